@@ -13,7 +13,7 @@ Public Class Dblayer
         FMDocuments.CreateWord(ds, DOC_CAT, DOC_WID_ITEM, "ENERGIEMANAGEMENT")
         FMDocuments.CreateWord(ds, DOC_CAT, DOC_WID_Bezugsgroessen, "ENERGIEMANAGEMENT")
     End Sub
-    Public Shared Function GetEbbs(ds As XMLStructure.TORTERIODataSource, pnr As String, UserID As String) As DataTable
+    Public Shared Function GetEbbs(ds As XMLStructure.TORTERIODataSource, Optional pnr As String = "", Optional UserID As String = "") As DataTable
         Try
             Dim para As New List(Of DbParameter)
             Dim sql = "select ebb_id,bezeichnung,case when lieg.STRASSE = '**ND**' then '' else lieg.STRASSE end as STRASSE, lieg.PLZ + ' / ' + case when lieg.ORT ='**ND**' then '' else lieg.ORT end  as adresse,obj.BEZ as gebbez,lieg.liegid" & vbCrLf
@@ -56,7 +56,7 @@ Public Class Dblayer
             Return Nothing
         End Try
     End Function
-    Public Shared Function GetZaehlerByEBBID(ds As XMLStructure.TORTERIODataSource, EBBID As Integer, LiegID As String, jahr As String, abgeschlossen As Integer, chkAbgeschlossen As Boolean, chkOffen As Boolean, chkBearbeitung As Boolean) As DataTable
+    Public Shared Function GetZaehlerByEBBID(ds As XMLStructure.TORTERIODataSource, EBBID As Integer, LiegID As String, jahr As String, Optional abgeschlossen As Integer = 0, Optional chkAbgeschlossen As Boolean = False, Optional chkOffen As Boolean = False, Optional chkBearbeitung As Boolean = False) As DataTable
         Try
             Dim sql = String.Empty
             If abgeschlossen = 1 Then
@@ -202,7 +202,7 @@ Public Class Dblayer
             Return Nothing
         End Try
     End Function
-    Public Shared Function GetSearchProviderData(ds As XMLStructure.TORTERIODataSource, pnr As String, UserID As String, Optional sqlFilter As String = "") As DataTable
+    Public Shared Function GetSearchProviderData(ds As XMLStructure.TORTERIODataSource, pnr As String, UserID As String, Optional sqlFilter As String = "", Optional sqlParameters As List(Of DbParameter) = Nothing) As DataTable
 
         Dim sql As String = ""
         sql &= "select distinct yr.jahr, zae.ZAEHLER_NAME,isnull(zae.zaehler_nr,'') + ' / ' +  isnull(zae.ZAEHLER_NAME,'') + ' / ' + isnull(z.zaehler_nr,'') as zaehler_NrNa," & vbCrLf
@@ -241,7 +241,7 @@ Public Class Dblayer
             sql &= " AND " & sqlFilter & vbCrLf
         End If
         sql &= "order by ebb.ebb_id,zaehler_id,tarifgruppe" & vbCrLf
-        Return ds.RunQueryTimeOut(sql, 240)
+        Return ds.RunQueryTimeOut(sql, 240, sqlParameters?.ToArray())
     End Function
     Public Shared Function InsertEintrag(ds As XMLStructure.TORTERIODataSource, Status As ZaehlerArt, ZaehlerNr As String, EBBID As String, Jahr As String, GrpId As String) As Boolean
         Try
@@ -353,7 +353,7 @@ Public Class Dblayer
             Return False
         End Try
     End Function
-    Public Shared Function GetBezugsgroessenByJahrEbbID(ds As XMLStructure.TORTERIODataSource, Jahr As String, EBBID As String, abgeschlossen As Integer) As DataTable
+    Public Shared Function GetBezugsgroessenByJahrEbbID(ds As XMLStructure.TORTERIODataSource, Jahr As String, EBBID As String, Optional abgeschlossen As Integer = 0) As DataTable
         Try
             Dim sql As String = "select * from T_EM_ENERGIE_EXTERNE_EINGABE_BEZUGSGROESSEN where ebbid=@ebbid and jahr=@jahr" & vbCrLf
             If abgeschlossen = 1 Then

@@ -1,5 +1,5 @@
 Partial Class EMExEinMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     Friend WithEvents panTop As System.Windows.Forms.Panel
     Friend WithEvents panMain As System.Windows.Forms.Panel
@@ -16,12 +16,12 @@ Partial Class EMExEinMain
     Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn7 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents dgEbb As ISH.ISH_DataGridView
+    Friend WithEvents dgEbb As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents picFilter As System.Windows.Forms.PictureBox
     Friend WithEvents txtFilter As System.Windows.Forms.TextBox
     Friend WithEvents lbFilter As System.Windows.Forms.Label
     Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
-    Friend WithEvents dgZaehler As ISH.ISH_DataGridView
+    Friend WithEvents dgZaehler As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents cmdDatenEingabe As System.Windows.Forms.Button
     Friend WithEvents cmdProzess As System.Windows.Forms.Button

@@ -1,9 +1,9 @@
 Imports System.Globalization
-Imports ISH
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.XMLStructure
 
 Partial Public Class EMExEinMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     ''' <summary>
     ''' Fills the computed report columns cell by cell. Year-over-year values compare each row with

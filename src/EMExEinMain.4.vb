@@ -1,5 +1,5 @@
 Partial Public Class EMExEinMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
 #Region "Methoden"
     ''' <summary>
@@ -10,45 +10,45 @@ Partial Public Class EMExEinMain
         Try
             With Me.dgReportEKZ
                 .AutoGenerateColumns = False
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colEnArt", "Art", "en_art", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colEnArt", "Art", "en_art", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colEnArt").AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCellsExceptHeader
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colJahr", "Jahr", "jahr", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colJahr", "Jahr", "jahr", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colJahr").AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCellsExceptHeader
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colSTage", "S Tage", "stage", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colSTage", "S Tage", "stage", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colSTage").AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCellsExceptHeader
                 .Columns("colSTage").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colSgmeh", "Verbrauch (Vergleich)", "Sgmeh", 10, 80, DataGridViewAutoSizeColumnsMode.Fill, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colSgmeh", "Verbrauch (Vergleich)", "Sgmeh", 10, 80, DataGridViewAutoSizeColumnsMode.Fill, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colSgmeh").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colMeVergleich", "EH", "me_vergleich", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colAgmeh", "ABW %", "abw1", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colMeVergleich", "EH", "me_vergleich", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colAgmeh", "ABW %", "abw1", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colAgmeh").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colsgmko", "Gesamtkosten", "sgmko", 10, 80, DataGridViewAutoSizeColumnsMode.Fill, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colsgmko", "Gesamtkosten", "sgmko", 10, 80, DataGridViewAutoSizeColumnsMode.Fill, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colsgmko").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colAgmeh2", "ABW %", "abw2", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colAgmeh2", "ABW %", "abw2", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colAgmeh2").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colKosten", "Kosten/EH ", "kosten", 10, 80, DataGridViewAutoSizeColumnsMode.Fill, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colKosten", "Kosten/EH ", "kosten", 10, 80, DataGridViewAutoSizeColumnsMode.Fill, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colKosten").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colAgmeh3", "ABW %", "abw3", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colAgmeh3", "ABW %", "abw3", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colAgmeh3").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colM2", "m2", "m2", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colM2", "m2", "m2", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colM2").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colHGT", "HGT", "hgt", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colHGT", "HGT", "hgt", 10, 40, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 .Columns("colHGT").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 ' Both branches add colKZK and colKZ under the same names, so the Tag and
                 ' alignment lines below work in either mode. Only the two flag arguments differ:
                 ' with mode False they match colAnzahlZ, with mode True they match the other
                 ' report columns.
                 If mode = False Then
-                    ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colKZK", "KZ(K)", "kzk", 10, 50, DataGridViewAutoSizeColumnsMode.None, True, False, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-                    ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colKZ", "KZ", "kz", 10, 50, DataGridViewAutoSizeColumnsMode.None, True, False, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                    TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colKZK", "KZ(K)", "kzk", 10, 50, DataGridViewAutoSizeColumnsMode.None, True, False, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                    TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colKZ", "KZ", "kz", 10, 50, DataGridViewAutoSizeColumnsMode.None, True, False, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 Else
-                    ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colKZK", "KZ(K)", "kzk", 10, 50, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
-                    ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colKZ", "KZ", "kz", 10, 50, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                    TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colKZK", "KZ(K)", "kzk", 10, 50, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                    TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colKZ", "KZ", "kz", 10, 50, DataGridViewAutoSizeColumnsMode.None, False, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
                 End If
 
                 .Columns("colKZK").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 .Columns("colKZ").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-                ISH.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colAnzahlZ", "AnzahlZ", "anzahl_z", 10, 10, DataGridViewAutoSizeColumnsMode.None, True, False, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
+                TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(Me.dgReportEKZ, "colAnzahlZ", "AnzahlZ", "anzahl_z", 10, 10, DataGridViewAutoSizeColumnsMode.None, True, False, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
 
                 ' Tags must be set after every column exists. They add up to 98, so about 2
                 ' percent of the width stays unassigned.

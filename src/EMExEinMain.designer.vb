@@ -1,5 +1,5 @@
 Partial Class EMExEinMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -28,7 +28,7 @@ Partial Class EMExEinMain
         Me.cmdProzess = New System.Windows.Forms.Button()
         Me.cmdDatenEingabe = New System.Windows.Forms.Button()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
-        Me.dgEbb = New ISH.ISH_DataGridView()
+        Me.dgEbb = New TORTERIO.TORTERIO_DataGridView()
         Me.Label31 = New System.Windows.Forms.Label()
         Me.Label30 = New System.Windows.Forms.Label()
         Me.PanelAbgeschlossenB = New System.Windows.Forms.Panel()
@@ -61,7 +61,7 @@ Partial Class EMExEinMain
         Me.Label27 = New System.Windows.Forms.Label()
         Me.tpBezug = New System.Windows.Forms.TabPage()
         Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel()
-        Me.dgBezugsgroessen = New ISH.ISH_DataGridView()
+        Me.dgBezugsgroessen = New TORTERIO.TORTERIO_DataGridView()
         Me.tbBenennung = New System.Windows.Forms.TextBox()
         Me.Label11 = New System.Windows.Forms.Label()
         Me.Label14 = New System.Windows.Forms.Label()
@@ -87,11 +87,11 @@ Partial Class EMExEinMain
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.lbDokumentAdd = New System.Windows.Forms.LinkLabel()
         Me.tpZaehler = New System.Windows.Forms.TabPage()
-        Me.dgZaehler = New ISH.ISH_DataGridView()
+        Me.dgZaehler = New TORTERIO.TORTERIO_DataGridView()
         Me.tpVerbrauchsreport = New System.Windows.Forms.TabPage()
-        Me.dgReport = New ISH.ISH_DataGridView()
+        Me.dgReport = New TORTERIO.TORTERIO_DataGridView()
         Me.tbVerbrauchEKZ = New System.Windows.Forms.TabPage()
-        Me.dgReportEKZ = New ISH.ISH_DataGridView()
+        Me.dgReportEKZ = New TORTERIO.TORTERIO_DataGridView()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.picFilter = New System.Windows.Forms.PictureBox()
         Me.txtFilter = New System.Windows.Forms.TextBox()
@@ -101,7 +101,7 @@ Partial Class EMExEinMain
         Me.mnuDeselectAll = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmsZaehler = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cmsmnuAddZaehler = New System.Windows.Forms.ToolStripMenuItem()
-        Me.hlp = New ISH.BLL.ISHHelpProvider()
+        Me.hlp = New TORTERIO.BLL.TORTERIOHelpProvider()
         Me.TableLayoutPanel3 = New System.Windows.Forms.TableLayoutPanel()
         Me.Label25 = New System.Windows.Forms.Label()
         Me.Label26 = New System.Windows.Forms.Label()
@@ -294,8 +294,8 @@ Partial Class EMExEinMain
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle1.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle1.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle1.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle1.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle1.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgEbb.DefaultCellStyle = DataGridViewCellStyle1
@@ -720,8 +720,8 @@ Partial Class EMExEinMain
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle2.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle2.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle2.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle2.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle2.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle2.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgBezugsgroessen.DefaultCellStyle = DataGridViewCellStyle2
@@ -965,7 +965,7 @@ Partial Class EMExEinMain
         '
         Me.Panel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel1.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel2.SetColumnSpan(Me.Panel1, 7)
         Me.Panel1.Location = New System.Drawing.Point(3, 187)
         Me.Panel1.Name = "Panel1"
@@ -1009,8 +1009,8 @@ Partial Class EMExEinMain
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle3.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle3.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle3.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle3.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle3.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgZaehler.DefaultCellStyle = DataGridViewCellStyle3
@@ -1053,8 +1053,8 @@ Partial Class EMExEinMain
         DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle4.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle4.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle4.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle4.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle4.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle4.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgReport.DefaultCellStyle = DataGridViewCellStyle4
@@ -1098,8 +1098,8 @@ Partial Class EMExEinMain
         DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle5.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle5.Font = New System.Drawing.Font("Arial", 9.0!)
-        DataGridViewCellStyle5.ForeColor = ISH.ISH_Theming.Theming.CurrentTheme.TextColor
-        DataGridViewCellStyle5.SelectionBackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        DataGridViewCellStyle5.ForeColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.TextColor
+        DataGridViewCellStyle5.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.dgReportEKZ.DefaultCellStyle = DataGridViewCellStyle5
@@ -1123,7 +1123,7 @@ Partial Class EMExEinMain
         '
         Me.Panel2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel2.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel2.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.Panel2.Location = New System.Drawing.Point(3, 8)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(976, 3)

@@ -65,6 +65,7 @@ Partial Public Class EMExEinMain
         ' The timer ticks every 250 ms from construction on, not only after Load.
         m_timer.Interval = 250
         m_timer.Enabled = True
+        AddHandler m_timer.Tick, AddressOf OnTimer
         DataGridViewServiceProvider.Register(dgEbb)
         DataGridViewServiceProvider.Register(dgZaehler)
         ' The handler is wired in the constructor, so session changes can arrive before Load has

@@ -65,10 +65,11 @@ Public Class EMExEinSearchProvider
             Dim metaSecurityPolicy As Secure.Interface.ISecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("EnergiemanagementExterneEingabe")
             If metaSecurityPolicy.AllowRead Then
                 Dim metaSecurityDataProvider As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("EnergiemanagementExterneEingabeDatenlieferant")
-                ' GetSQLWhere receives this factory to build DbParameter objects from m_ds. Only
-                ' Item1 of its result, the WHERE text, is used.
+                ' GetSQLWhere receives this factory to build DbParameter objects from m_ds. Item1
+                ' of its result is the WHERE text, Item2 the parameters it names.
                 Dim GetDBPram As Global.System.Func(Of String, Object, System.Data.Common.DbParameter) = (Function(name As String, value As Object) m_ds.GetNewParameter(name, value))
-                strSQLWhere = Me.GetSQLWhere(Parameter, True, GetDBPram).Item1
+                Dim sqlWhere = Me.GetSQLWhere(Parameter, True, GetDBPram)
+                strSQLWhere = sqlWhere.Item1
                 Dim user As String = ""
                 Dim pnr As String = ""
                 Dim allProjects As Boolean = False
@@ -84,7 +85,7 @@ Public Class EMExEinSearchProvider
                     End If
                 End If
 
-                Dim dt As DataTable = Dblayer.GetSearchProviderData(Me.m_ds, user, pnr, strSQLWhere)
+                Dim dt As DataTable = Dblayer.GetSearchProviderData(Me.m_ds, user, pnr, strSQLWhere, sqlWhere.Item2)
                 If dt IsNot Nothing Then
 
 

@@ -926,6 +926,7 @@ Public Class FAuslesen
     '   Suchbox
     '*************************************************************************************************
     Dim m_lastKeytime As DateTime? = Nothing
+    Private WithEvents m_timer As New Timer With {.Interval = 250, .Enabled = True}
 
     Private Sub tbSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFilter.KeyDown
         txtFilter.ForeColor = System.Drawing.Color.Black
@@ -933,7 +934,7 @@ Public Class FAuslesen
     End Sub
 
 
-    Private Sub OnTimer(sender As Object, e As EventArgs)
+    Private Sub OnTimer(sender As Object, e As EventArgs) Handles m_timer.Tick
         If m_lastKeytime.HasValue Then
             If (Now - m_lastKeytime.Value).TotalMilliseconds >= 100 Then
                 m_lastKeytime = Nothing

@@ -52,7 +52,7 @@ Partial Class FBezug
         Me.tbBrutto = New System.Windows.Forms.TextBox()
         Me.cmdAdd = New System.Windows.Forms.Button()
         Me.Panel2 = New System.Windows.Forms.Panel()
-        Me.dgBezugsgroessen = New ISH.ISH_DataGridView()
+        Me.dgBezugsgroessen = New TORTERIO.TORTERIO_DataGridView()
         Me.TableLayoutPanel2.SuspendLayout()
         Me.TableLayoutPanel1.SuspendLayout()
         CType(Me.dgBezugsgroessen, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -337,7 +337,7 @@ Partial Class FBezug
         '
         Me.Panel2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel2.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel2.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.Panel2.Location = New System.Drawing.Point(12, 174)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(718, 3)
@@ -431,6 +431,6 @@ Partial Class FBezug
     Friend WithEvents tbGeschossflaeche As System.Windows.Forms.TextBox
     Friend WithEvents tbLichteRaumhoehe As System.Windows.Forms.TextBox
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
-    Friend WithEvents dgBezugsgroessen As ISH.ISH_DataGridView
+    Friend WithEvents dgBezugsgroessen As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents cmdAdd As System.Windows.Forms.Button
 End Class

@@ -1,13 +1,13 @@
-Imports ISH
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.XMLStructure
 
 Public Class FBezug
 
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     Private m_EBBID As String
     Private m_UID As Integer
 
-    Public Sub New(ds As ISHDataSource, EbbID As String, UID As Integer)
+    Public Sub New(ds As TORTERIODataSource, EbbID As String, UID As Integer)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()

@@ -1,13 +1,13 @@
-Imports ISH.XMLStructure
+Imports TORTERIO.XMLStructure
 Imports ishlib
-Imports ISH.Types
+Imports TORTERIO.Types
 
 Public Class FLiegInfo
     Dim m_ebbID As Integer
-    Dim m_ds As ISHDataSource
+    Dim m_ds As TORTERIODataSource
     Dim m_uid As Integer
 
-    Public Sub New(ByVal ds As ISHDataSource, ByVal EbbID As Integer)
+    Public Sub New(ByVal ds As TORTERIODataSource, ByVal EbbID As Integer)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()

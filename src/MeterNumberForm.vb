@@ -2,9 +2,9 @@ Imports System.Windows.Forms
 Public Class MeterNumberForm
 
     Private m_ebbID As String
-    Private m_ds As ISH.XMLStructure.ISHDataSource
+    Private m_ds As TORTERIO.XMLStructure.TORTERIODataSource
 
-    Public Sub New(ByVal ds As ISH.XMLStructure.ISHDataSource, ByVal ebbID As String)
+    Public Sub New(ByVal ds As TORTERIO.XMLStructure.TORTERIODataSource, ByVal ebbID As String)
 
         ' This call is required by the designer.
         InitializeComponent()

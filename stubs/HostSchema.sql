@@ -1,0 +1,1 @@
+-- Host tables (filled by the helper)
