@@ -24,6 +24,9 @@ Public Module TestHost
         End If
         Messages.Clear()
         m_answers.Clear()
+        m_dialogs.Clear()
+        ' Panels of earlier tests stay subscribed to the session store; they are let go here.
+        GetType(SessionService).GetField("SessionValueChangedEvent", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Nothing)
         HostSettings.Load(Path.Combine(HostStart.Program.HostDirectory, "host.settings"))
         Dim file = Path.GetFullPath(Guid.NewGuid().ToString("N") & ".db")
         HostStart.Program.CreateDatabase(file)
@@ -44,10 +47,28 @@ Public Module TestHost
         Return DirectCast(parent.Controls.Find(name, True).Single(), T)
     End Function
 
-    ''' <summary>A private field of the plug-in's classes (menu items, timers, data).</summary>
-    Public Function Field(Of T)(owner As Object, name As String) As T
-        Return DirectCast(owner.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(owner), T)
+    ''' <summary>A non-public member of the plug-in's classes: a WithEvents control or menu
+    ''' item (a property) or a plain field.</summary>
+    Public Function Member(Of T)(owner As Object, name As String) As T
+        Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim prop = owner.GetType().GetProperty(name, flags)
+        If prop IsNot Nothing Then Return DirectCast(prop.GetValue(owner), T)
+        Return DirectCast(owner.GetType().GetField(name, flags).GetValue(owner), T)
     End Function
+
+    ''' <summary>Clicks the content of a grid cell, as the user does.</summary>
+    Public Sub ClickCell(grid As DataGridView, columnName As String, rowIndex As Integer)
+        Dim args As New DataGridViewCellEventArgs(grid.Columns(columnName).Index, rowIndex)
+        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {args})
+    End Sub
+
+    Private ReadOnly m_dialogs As New List(Of KeyValuePair(Of String, Action(Of Form)))
+
+    ''' <summary>When a window of that type name appears, the action gets it once (and may
+    ''' read, click and close it); a modal window not closed by the action is closed.</summary>
+    Public Sub OnDialog(typeName As String, action As Action(Of Form))
+        m_dialogs.Add(New KeyValuePair(Of String, Action(Of Form))(typeName, action))
+    End Sub
 
     ''' <summary>Answers for the next message boxes, in turn. A box without a queued answer
     ''' gets No, else Cancel, else OK, so that no test waits on a modal box.</summary>
@@ -59,6 +80,13 @@ Public Module TestHost
 
     Private Sub AnswerMessageBoxes()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            Dim handler = m_dialogs.FirstOrDefault(Function(d) d.Key = f.GetType().Name)
+            If handler.Key IsNot Nothing AndAlso f.Visible Then
+                m_dialogs.Remove(handler)
+                handler.Value.Invoke(f)
+                If f.Modal AndAlso f.Visible Then f.Close()
+                Continue For
+            End If
             If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible Then Continue For
             Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
             Dim buttons = f.Controls.OfType(Of Button)().ToList()

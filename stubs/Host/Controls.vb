@@ -105,7 +105,8 @@ Namespace TORTERIO
             Else
                 m_ownFilter = m_baseFilter & textFilter
             End If
-            view.RowFilter = m_ownFilter
+            ' Setting the filter rebinds the grid, which drops unbound cell values (ticks).
+            If view.RowFilter <> m_ownFilter Then view.RowFilter = m_ownFilter
             m_ownFilter = view.RowFilter
             If FilterLabel IsNot Nothing Then FilterLabel.Text = view.Count.ToString()
         End Sub

@@ -11,7 +11,6 @@ Namespace TORTERIO.XMLStructure
         Public Sub New(databaseFile As String)
             m_connection = New SqliteConnection("Data Source=" & databaseFile & ";Version=3;")
             m_connection.Open()
-            SqlTranslator.RegisterFunctions(m_connection)
         End Sub
 
         Public ReadOnly Property Connection As DbConnection
@@ -37,12 +36,53 @@ Namespace TORTERIO.XMLStructure
         Public Function RunQueryTimeOut(sql As String, seconds As Integer, Optional parameters As DbParameter() = Nothing) As DataTable
             Using cmd = CreateCommand(sql, parameters)
                 cmd.CommandTimeout = seconds
-                Dim dt As New DataTable()
-                Using adapter As New SqliteDataAdapter(cmd)
-                    adapter.Fill(dt)
+                Using reader = cmd.ExecuteReader()
+                    Return ReadTable(reader)
                 End Using
-                Return dt
             End Using
+        End Function
+
+        ''' <summary>The rows as SqliteDataAdapter.Fill gives them: column types from the declared
+        ''' types (BIT Boolean, DATETIME DateTime, ...), a repeated column name numbered (STATUS,
+        ''' STATUS1). Except that text in a DATETIME column, which SQL Server would have converted
+        ''' when it was written (the plug-in writes a date with ToString, or ''), reads as that
+        ''' date instead of failing the whole query.</summary>
+        Private Shared Function ReadTable(reader As SqliteDataReader) As DataTable
+            Dim dt As New DataTable()
+            For i = 0 To reader.FieldCount - 1
+                Dim name = reader.GetName(i)
+                Dim unique = name
+                Dim n = 0
+                While dt.Columns.Contains(unique)
+                    n += 1
+                    unique = name & n
+                End While
+                dt.Columns.Add(unique, reader.GetFieldType(i))
+            Next
+            dt.BeginLoadData()
+            While reader.Read()
+                Dim values(reader.FieldCount - 1) As Object
+                For i = 0 To reader.FieldCount - 1
+                    values(i) = ReadValue(reader, i)
+                Next
+                dt.LoadDataRow(values, True)
+            End While
+            dt.EndLoadData()
+            Return dt
+        End Function
+
+        ''' <summary>A value; for text in a DATETIME column SQL Server's conversion: '' is
+        ''' 1900-01-01, other text a date in the session's (German) format, else NULL.</summary>
+        Private Shared Function ReadValue(reader As SqliteDataReader, i As Integer) As Object
+            Try
+                Return reader.GetValue(i)
+            Catch ex As FormatException When reader.GetFieldType(i) Is GetType(DateTime)
+                Dim text = reader.GetString(i).Trim()
+                Dim d As DateTime
+                If text = "" Then Return New DateTime(1900, 1, 1)
+                If DateTime.TryParse(text, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d) Then Return d
+                Return DBNull.Value
+            End Try
         End Function
 
         Public Function GetFirstRow(sql As String) As DataRow

@@ -12,6 +12,7 @@ Imports System.Reflection
 Imports System.Threading
 Imports TORTERIO
 Imports TORTERIO.PlugInLib
+Imports TORTERIO.Search
 Imports Mono.Data.Sqlite
 
 Public Module Program
@@ -91,7 +92,26 @@ Public Module Program
     ''' <summary>Runs the plug-in's search provider with "name=value" parameter values and
     ''' prints the result rows with their visible columns.</summary>
     Public Function RunSearch(values As String(), output As TextWriter) As Integer
-        output.WriteLine("search: not yet")
-        Return 1
+        Dim asm = Assembly.LoadFrom(Path.Combine(HostDirectory, "GarlaRen.dll"))
+        Dim providerType = asm.GetTypes().First(Function(t) GetType(SearchProviderBase).IsAssignableFrom(t))
+        Dim sourceName = HostSettings.Values.Keys.First(Function(k) k.StartsWith("DataSource.")).Substring("DataSource.".Length)
+        Dim provider = DirectCast(Activator.CreateInstance(providerType, XMLStructure.XMLProject.ActiveProject.GetDataSource(sourceName)), SearchProviderBase)
+        For Each value In values
+            Dim parts = value.Split({"="c}, 2)
+            Dim parameter = provider.Parameters.First(Function(p) String.Equals(p.Name, parts(0), StringComparison.OrdinalIgnoreCase))
+            parameter.Value = If(parameter.DataType Is GetType(Boolean), CObj(CBool(parts(1))), parts(1))
+        Next
+        Dim result = provider.Search(provider.Parameters)
+        If result Is Nothing Then
+            output.WriteLine("Keine Suche möglich.")
+            Return 2
+        End If
+        Dim columns = result.Columns.Where(Function(c) c.Visible).ToList()
+        output.WriteLine(String.Join(vbTab, columns.Select(Function(c) c.Caption)))
+        For Each row As DataRow In result.Data.Rows
+            output.WriteLine(String.Join(vbTab, columns.Select(Function(c) Convert.ToString(row(c.Name)))))
+        Next
+        output.WriteLine(result.Data.Rows.Count & " Treffer")
+        Return 0
     End Function
 End Module
