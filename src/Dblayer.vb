@@ -279,6 +279,14 @@ Public Class Dblayer
                 iu.AddDataParameter("Ablesedatum", ablesedatum)
                 iu.AddDataParameter("Zaehlerstand", zaehlerstand)
                 iu.AddDataParameter("Zaehlerkonstante", Zaehlerkonstante)
+            ElseIf Status = ZaehlerArt.Oel Then
+                iu.AddDataParameter("Energietraeger", energietraeger)
+                iu.AddDataParameter("Mengeneinheit", mengeeinheit)
+                iu.AddDataParameter("verbrauchsstelle", verbrauchsstelle)
+                iu.AddDataParameter("Ablesedatum", ablesedatum)
+                iu.AddDataParameter("tankinhaltjahresmenge", TankinhaltJahresmenge)
+                iu.AddDataParameter("einkaufsmenge", Einkaufsmenge)
+                iu.AddDataParameter("kostennetto", KostenNetto)
             ElseIf Status = ZaehlerArt.Holz Then
                 iu.AddDataParameter("Energietraeger", energietraeger)
                 iu.AddDataParameter("Mengeneinheit", mengeeinheit)

@@ -86,7 +86,7 @@ Public Class FEingabe
             Call AddTextboxColumnToDG(dgEingabe, "colNacht", "Nacht", "Nacht", 10, 100, DataGridViewAutoSizeColumnsMode.None, False, False, "", DataGridViewContentAlignment.MiddleRight)
 
             Call AddTextboxColumnToDG(dgEingabe, "colZaehlerstand", "Zählerstand", "zaehlerstand", 10, 100, DataGridViewAutoSizeColumnsMode.None, False, False, "", DataGridViewContentAlignment.MiddleRight)
-            Call AddTextboxColumnToDG(dgEingabe, "colTankinhalt", "Tankinhalt", "tankinhalt", 10, 100, DataGridViewAutoSizeColumnsMode.None, False, False, "", DataGridViewContentAlignment.MiddleRight)
+            Call AddTextboxColumnToDG(dgEingabe, "colTankinhalt", "Tankinhalt", "tankinhaltjahresmenge", 10, 100, DataGridViewAutoSizeColumnsMode.None, False, False, "", DataGridViewContentAlignment.MiddleRight)
             Call AddTextboxColumnToDG(dgEingabe, "colEinkaufsmenge", "Einkaufsmenge", "Einkaufsmenge", 10, 100, DataGridViewAutoSizeColumnsMode.None, False, False, "", DataGridViewContentAlignment.MiddleRight)
             Call AddTextboxColumnToDG(dgEingabe, "colkostenNetto", "KostenNetto", "Kostennetto", 10, 100, DataGridViewAutoSizeColumnsMode.None, False, False, "", DataGridViewContentAlignment.MiddleRight)
             Dim cb As New DataGridViewComboBoxColumn

@@ -101,7 +101,6 @@ CREATE TABLE T_EM_ENERGIE_EXTERNE_EINGABE (
     ablesedatum DATETIME,
     zaehlerstand NVARCHAR(50),
     zaehlerkonstante NVARCHAR(50),
-    tankinhalt NVARCHAR(50),
     tankinhaltjahresmenge NVARCHAR(50),
     einkaufsmenge NVARCHAR(50),
     kostennetto NVARCHAR(50),

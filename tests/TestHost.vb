@@ -28,7 +28,10 @@ Public Module TestHost
         ' Panels of earlier tests stay subscribed to the session store; they are let go here.
         GetType(SessionService).GetField("SessionValueChangedEvent", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Nothing)
         HostSettings.Load(Path.Combine(HostStart.Program.HostDirectory, "host.settings"))
-        Dim file = Path.GetFullPath(Guid.NewGuid().ToString("N") & ".db")
+        For Each older In Directory.GetFiles(".", "test-*.db")
+            IO.File.Delete(older)
+        Next
+        Dim file = Path.GetFullPath("test-" & Guid.NewGuid().ToString("N") & ".db")
         HostStart.Program.CreateDatabase(file)
         HostSettings.Values("DataSource.TORTERIO") = file
         Return XMLProject.ActiveProject.GetDataSource("TORTERIO")
