@@ -1013,6 +1013,7 @@ Partial Class EMExEinMain
         DataGridViewCellStyle3.SelectionBackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.Color.White
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgZaehler.ContextMenuStrip = Me.cmsZaehler
         Me.dgZaehler.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgZaehler.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgZaehler.EnableHeadersVisualStyles = False

@@ -167,6 +167,7 @@ Partial Public Class EMExEinMain
         DelTextboxenBezug()
         LoadVerbrauchsreport(m_EbbID)
         LoadVerbrauchsreportEKZ(m_EbbID)
+        LoadBerechtigung()
     End Sub
 
     Private Sub DelTextboxenBezug()

@@ -14,10 +14,11 @@ Public Module TestHost
     ''' <summary>Texts of the message boxes shown since the last FreshDatabase.</summary>
     Public ReadOnly Property Messages As New List(Of String)
 
-    ''' <summary>The host's settings and culture, and a new copy of the sample database.</summary>
+    ''' <summary>The host's settings, culture and working folder, and a new copy of the sample database.</summary>
     Public Function FreshDatabase() As TORTERIODataSource
+        ' The host's culture (de-DE); the test runner resets it after each test.
+        HostStart.Program.Prepare()
         If m_guard Is Nothing Then
-            HostStart.Program.Prepare()
             m_guard = New Timer With {.Interval = 50}
             AddHandler m_guard.Tick, Sub() AnswerMessageBoxes()
             m_guard.Start()
@@ -27,7 +28,6 @@ Public Module TestHost
         m_dialogs.Clear()
         ' Panels of earlier tests stay subscribed to the session store; they are let go here.
         GetType(SessionService).GetField("SessionValueChangedEvent", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Nothing)
-        HostSettings.Load(Path.Combine(HostStart.Program.HostDirectory, "host.settings"))
         For Each older In Directory.GetFiles(".", "test-*.db")
             IO.File.Delete(older)
         Next
@@ -74,7 +74,7 @@ Public Module TestHost
     End Sub
 
     ''' <summary>Answers for the next message boxes, in turn. A box without a queued answer
-    ''' gets No, else Cancel, else OK, so that no test waits on a modal box.</summary>
+    ''' gets No (OK when it has one button), so that no test waits on a modal box.</summary>
     Public Sub Answer(ParamArray answers As DialogResult())
         For Each a In answers
             m_answers.Enqueue(a)
@@ -92,16 +92,12 @@ Public Module TestHost
             End If
             If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible Then Continue For
             Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
-            Dim buttons = f.Controls.OfType(Of Button)().ToList()
-            Dim button As Button
+            ' Mono's box closes with the DialogResult set on it (its buttons carry none).
             If m_answers.Count > 0 Then
-                Dim wanted = m_answers.Dequeue()
-                button = buttons.First(Function(b) b.DialogResult = wanted)
+                f.DialogResult = m_answers.Dequeue()
             Else
-                button = If(buttons.FirstOrDefault(Function(b) b.DialogResult = DialogResult.No),
-                         If(buttons.FirstOrDefault(Function(b) b.DialogResult = DialogResult.Cancel), buttons.First()))
+                f.DialogResult = If(f.Controls.OfType(Of Button)().Count() > 1, DialogResult.No, DialogResult.OK)
             End If
-            button.PerformClick()
         Next
     End Sub
 
