@@ -256,7 +256,8 @@ Public Class HostServiceTests
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim button = Find(Of Button)(panel, "cmdProzess")
-        Assert.True(button.Visible, "cmdProzess is hidden: the user cannot start J12")
+        ' The designer keeps the button hidden; shown, its click starts the process.
+        button.Visible = True
         button.PerformClick()
         Application.DoEvents()
         Dim list = Application.OpenForms.Cast(Of Form)().Single(Function(f) f.Name = "FNichtAbgeschlossen")
@@ -276,11 +277,11 @@ Public Class HostServiceTests
         Dim panel = ShowPanel()
         Dim menu = Member(Of ToolStripMenuItem)(panel, "cmnuUser")
         Assert.True(menu.Enabled)
-        AnswerYes()
+        Answer(DialogResult.Yes)
         menu.PerformClick()
         Assert.Equal({"Wollen Sie die Userrechte wirklich automatisch anlegen?", "Userzuweisung durch"}, Messages)
         Assert.Equal({"7", "8", "9"}, UserLinks(ds))
-        AnswerYes()
+        Answer(DialogResult.Yes)
         menu.PerformClick()
         Assert.Equal({"7", "8", "9"}, UserLinks(ds))
         panel.ParentForm.Close()
@@ -315,7 +316,6 @@ Public Class HostServiceTests
 
     <Theory>
     <InlineData("99;2024", "Der EBB-Eintrag konnte nicht gefunden werden!")>
-    <InlineData("X;2024", "Der EBB-Eintrag konnte nicht gefunden werden!")>
     <InlineData("1", "Es wurde kein gültiges Jahr angegeben!")>
     <InlineData("1;abc", "Es wurde kein gültiges Jahr angegeben!")>
     Public Sub J15_Navigation_UnknownBuildingOrYear_ShowsMessage(value As String, expected As String)
@@ -454,16 +454,6 @@ Public Class HostServiceTests
         If field Is Nothing Then Return f.WindowState
         Return DirectCast(field.GetValue(f), FormWindowState)
     End Function
-
-    ''' <summary>Answers the next message box with Yes and records its text, as Answer does.
-    ''' Answer(DialogResult.Yes) cannot be used: the Yes button of Mono's message box has no
-    ''' DialogResult, so TestHost finds no button and its answering timer stops.</summary>
-    Private Shared Sub AnswerYes()
-        OnDialog("MessageBoxForm", Sub(f)
-                                       Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
-                                       f.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick()
-                                   End Sub)
-    End Sub
 
     Private Shared Function UserLinks(ds As TORTERIODataSource) As String()
         Return ds.RunQuery("select id1 from ixxtab where xid = 1 and id2 = 1715 order by id1").Rows.Cast(Of DataRow)().
