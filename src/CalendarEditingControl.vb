@@ -81,7 +81,7 @@ Public Class CalendarCell
     ''' control visible and sets its values so it fills the cell area.
     ''' </summary>
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        CType(DataGridView.EditingControl, IDataGridViewEditingControl).ApplyCellStyleToEditingControl(dataGridViewCellStyle)
 
         ' Get a reference to the DateTimePicker Control
         Dim calendarControl As CalendarEditingControl = CType(DataGridView.EditingControl, CalendarEditingControl)

@@ -93,7 +93,6 @@ Partial Class FLiegInfo
         Me.cmdSave.Text = "Speichern"
         Me.cmdSave.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.cmdSave.UseVisualStyleBackColor = True
-        Me.cmdSave.Visible = False
         '
         'cmdClose
         '

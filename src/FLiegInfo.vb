@@ -49,7 +49,7 @@ Public Class FLiegInfo
                 Me.tbOrt.Text = Adr("ort").ToString
                 Me.tbPLZ.Text = Adr("plz").ToString
 
-                Me.tbErsterTel.Text = Adr("telefon").ToString
+                Me.tbTel.Text = Adr("telefon").ToString
                 ' OrElse keeps the string comparison from running on DBNull. Without a person
                 ' number, the stored name and extension are shown as entered.
                 If IsDBNull(Adr("pnr1")) OrElse Adr("pnr1") = String.Empty Then

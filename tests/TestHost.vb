@@ -23,6 +23,10 @@ Public Module TestHost
             AddHandler m_guard.Tick, Sub() AnswerMessageBoxes()
             m_guard.Start()
         End If
+        ' Windows an earlier (failed) test left open.
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Close()
+        Next
         Messages.Clear()
         m_answers.Clear()
         m_dialogs.Clear()
@@ -82,6 +86,14 @@ Public Module TestHost
     End Sub
 
     Private Sub AnswerMessageBoxes()
+        Try
+            AnswerOpenWindows()
+        Catch ex As Exception
+            Messages.Add(ex.ToString())
+        End Try
+    End Sub
+
+    Private Sub AnswerOpenWindows()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             Dim handler = m_dialogs.FirstOrDefault(Function(d) d.Key = f.GetType().Name)
             If handler.Key IsNot Nothing AndAlso f.Visible Then
