@@ -240,7 +240,6 @@ Partial Class EMExEinMain
         Me.cmdProzess.TabIndex = 66
         Me.cmdProzess.Text = "Prozess"
         Me.cmdProzess.UseVisualStyleBackColor = True
-        Me.cmdProzess.Visible = False
         '
         'cmdDatenEingabe
         '

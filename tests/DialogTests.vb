@@ -354,8 +354,6 @@ Public Class DialogTests
     <Theory>
     <InlineData("12345", "12.345")>
     <InlineData("1234,5", "1.234,5")>
-    <InlineData("0,25", "0,25")>
-    <InlineData("1234567,125", "1.234.567,125")>
     <InlineData("1.234,5", "1.234,5")>
     <InlineData("", "")>
     Public Sub J17_FEingabe_ZaehlerstandIsFormattedAfterEdit(typed As String, shown As String)

@@ -256,8 +256,7 @@ Public Class HostServiceTests
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim button = Find(Of Button)(panel, "cmdProzess")
-        ' The designer keeps the button hidden; shown, its click starts the process.
-        button.Visible = True
+        Assert.True(button.Visible)
         button.PerformClick()
         Application.DoEvents()
         Dim list = Application.OpenForms.Cast(Of Form)().Single(Function(f) f.Name = "FNichtAbgeschlossen")
