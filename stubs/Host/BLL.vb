@@ -93,12 +93,8 @@ Namespace TORTERIO.BLL
     Public Class Dokumentenlaufzeit
         Public Property DatumFrom As Date
         Public Property DatumTo As Date
-        Public ReadOnly Property Key As String
-        Public ReadOnly Property Jahr As String
 
         Public Sub New(ds As TORTERIODataSource, active As Boolean, mode As Integer, key As String, from As String, [to] As String, jahr As String, useYear As Boolean)
-            Me.Key = key
-            Me.Jahr = jahr
         End Sub
     End Class
 

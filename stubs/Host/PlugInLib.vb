@@ -7,30 +7,18 @@ Namespace TORTERIO.PlugInLib
     <AttributeUsage(AttributeTargets.Class)>
     Public Class PlugInInfoAttribute
         Inherits Attribute
-        Public ReadOnly Property Name As String
-        Public ReadOnly Property Visible As Boolean
         Public ReadOnly Property DisplayName As String
-        Public ReadOnly Property Flag1 As Boolean
-        Public ReadOnly Property Group As String
-        Public ReadOnly Property Flag2 As Boolean
 
         Public Sub New(name As String, visible As Boolean, displayName As String, flag1 As Boolean, group As String, flag2 As Boolean)
-            Me.Name = name
-            Me.Visible = visible
             Me.DisplayName = displayName
-            Me.Flag1 = flag1
-            Me.Group = group
-            Me.Flag2 = flag2
         End Sub
     End Class
 
     <AttributeUsage(AttributeTargets.Class)>
     Public Class SecurityInfoAttribute
         Inherits Attribute
-        Public ReadOnly Property Names As String()
 
         Public Sub New(names As String())
-            Me.Names = names
         End Sub
     End Class
 
