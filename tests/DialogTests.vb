@@ -36,16 +36,6 @@ Public Class DialogTests
         Return Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.GetType().Name = typeName AndAlso f.Visible)
     End Function
 
-    Private Shared Function Invoke(target As Object, method As String, ParamArray args As Object()) As Object
-        Dim t = target.GetType()
-        While t IsNot Nothing
-            Dim m = t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
-            If m IsNot Nothing Then Return m.Invoke(target, args)
-            t = t.BaseType
-        End While
-        Throw New MissingMethodException(method)
-    End Function
-
     ''' <summary>Types the characters into the box as the keyboard does: each goes through
     ''' KeyPress and lands in the text unless a handler swallowed it.</summary>
     Private Shared Sub TypeKeys(box As TextBox, keys As String)
@@ -99,11 +89,6 @@ Public Class DialogTests
     ''' <summary>Selects a node by its text, a building before a type of the same name.</summary>
     Private Shared Sub SelectNode(tree As TreeView, text As String)
         tree.SelectedNode = AllNodes(tree.Nodes).Where(Function(n) n.Text = text).OrderBy(Function(n) If(n.GetType().Name = "EbbNode", 0, 1)).First()
-        Application.DoEvents()
-    End Sub
-
-    Private Shared Sub ShowTab(f As Form, page As String)
-        Find(Of TabControl)(f, "TabControl1").SelectedTab = Find(Of TabPage)(f, page)
         Application.DoEvents()
     End Sub
 

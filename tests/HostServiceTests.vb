@@ -14,7 +14,7 @@ Public Class HostServiceTests
     Public Sub J07_MeterDocument_HandsMeterToHostDialogAndReloadsGrid()
         Dim ds = FreshDatabase()
         Dim panel = ShowPanel()
-        SelectEbb(panel, 1)
+        SelectBuilding(panel, 1)
         Dim dgZaehler = Find(Of DataGridView)(panel, "dgZaehler")
         Assert.Equal("Dokument hinzufügen (2)", CStr(dgZaehler.Rows(RowOf(dgZaehler, "102")).Cells("colDokument").Value))
         Dim handed As String = Nothing
@@ -54,7 +54,7 @@ Public Class HostServiceTests
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe.AllowWrite") = toolWrite
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe@100001.AllowWrite") = liegenschaftWrite
         Dim panel = ShowPanel()
-        SelectEbb(panel, 1)
+        SelectBuilding(panel, 1)
         Dim handed = OpenMeterDocument(panel, "102")
         Assert.Contains("Schreibrecht: " & expected & vbCrLf, handed)
         panel.ParentForm.Close()
@@ -64,7 +64,7 @@ Public Class HostServiceTests
     Public Sub J07_AcknowledgedMeterDocument_OffersNoAddOrRemove()
         FreshDatabase()
         Dim panel = ShowPanel()
-        SelectEbb(panel, 1)
+        SelectBuilding(panel, 1)
         Dim handed = OpenMeterDocument(panel, "101")
         Assert.Contains("Schlüssel: 101" & vbCrLf, handed)
         Assert.Contains("Hinzufügen: False" & vbCrLf, handed)
@@ -77,7 +77,7 @@ Public Class HostServiceTests
         Dim ds = FreshDatabase()
         ds.ExcecuteNonQuery("update T_EM_EBB set liegid = NULL where ebb_id = 2")
         Dim panel = ShowPanel()
-        SelectEbb(panel, 2)
+        SelectBuilding(panel, 2)
         Dim opened = False
         OnDialog("FDoc", Sub(f) opened = True)
         Dim dgZaehler = Find(Of DataGridView)(panel, "dgZaehler")
@@ -91,7 +91,7 @@ Public Class HostServiceTests
     Public Sub J09_ReferenceSizeDocument_HandsEbbAndYearToHostDialog()
         FreshDatabase()
         Dim panel = ShowPanel()
-        SelectEbb(panel, 1)
+        SelectBuilding(panel, 1)
         Dim handed As String = Nothing
         OnDialog("FDoc", Sub(f) handed = DirectCast(f, FDoc).Description)
         Dim link = Find(Of LinkLabel)(panel, "lbDokumentAdd")
@@ -120,7 +120,7 @@ Public Class HostServiceTests
     Public Sub J07_GoToPlan_OpensDrawingReferenceAndZoomsOnElement()
         FreshDatabase()
         Dim panel = ShowPanel()
-        SelectEbb(panel, 1)
+        SelectBuilding(panel, 1)
         Dim dgZaehler = Find(Of DataGridView)(panel, "dgZaehler")
         Dim log = CaptureConsole(Sub() ClickCell(dgZaehler, "colGoToPlan", RowOf(dgZaehler, "101")))
         Assert.Equal({"PlugInManager.OpenDrawingWaitForNew Rathaus_KG.dwf",
@@ -136,7 +136,7 @@ Public Class HostServiceTests
         Dim ds = FreshDatabase()
         ds.ExcecuteNonQuery("delete from DOX_PLANREF where REF_TYPE = 'Zeichnungsreferenz'")
         Dim panel = ShowPanel()
-        SelectEbb(panel, 1)
+        SelectBuilding(panel, 1)
         Dim dgZaehler = Find(Of DataGridView)(panel, "dgZaehler")
         Dim log = CaptureConsole(Sub() ClickCell(dgZaehler, "colGoToPlan", RowOf(dgZaehler, "101")))
         Assert.Contains("PlugInManager.OpenDrawingWaitForNew Rathaus_EG.dwf", LogLines(log))
@@ -149,7 +149,7 @@ Public Class HostServiceTests
     Public Sub J07_GoToAsset_SwitchesToDoxWithAppSpaceAndHid()
         FreshDatabase()
         Dim panel = ShowPanel()
-        SelectEbb(panel, 1)
+        SelectBuilding(panel, 1)
         Dim dgZaehler = Find(Of DataGridView)(panel, "dgZaehler")
         Dim log = CaptureConsole(Sub() ClickCell(dgZaehler, "colGoToDox", RowOf(dgZaehler, "101")))
         Assert.Equal({"PluginSwitch.SwitchPluginDOX APPSPACE-ENERGIE /100001/HZ/WMZ101/"}, LogLines(log))
@@ -165,7 +165,7 @@ Public Class HostServiceTests
         Dim ds = FreshDatabase()
         If withoutPlanReference Then ds.ExcecuteNonQuery("delete from DOX_PLANREF")
         Dim panel = ShowPanel()
-        SelectEbb(panel, 1)
+        SelectBuilding(panel, 1)
         Dim dgZaehler = Find(Of DataGridView)(panel, "dgZaehler")
         Dim log = CaptureConsole(Sub() ClickCell(dgZaehler, column, RowOf(dgZaehler, meter)))
         Assert.Equal({expected}, Messages)
@@ -395,14 +395,6 @@ Public Class HostServiceTests
 #End Region
 
 #Region "Helpers"
-    Private Shared Sub SelectEbb(panel As GarlaRen.EMExEinMain, ebbId As Integer)
-        Dim dgEbb = Find(Of DataGridView)(panel, "dgEbb")
-        Dim row = dgEbb.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("colEbbID").Value) = ebbId)
-        dgEbb.CurrentCell = row.Cells("colEbbBez")
-        row.Selected = True
-        Application.DoEvents()
-    End Sub
-
     Private Shared Function RowOf(grid As DataGridView, meter As String) As Integer
         Dim row = grid.Rows.Cast(Of DataGridViewRow)().FirstOrDefault(Function(r) Convert.ToString(r.Cells("colZaehlerID").Value) = meter)
         Return If(row Is Nothing, -1, row.Index)

@@ -560,29 +560,11 @@ Public Class MainPanelTests
         Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) Convert.ToString(r.Cells(name).FormattedValue)).ToList()
     End Function
 
-    ''' <summary>Selects a building as a click on its row does.</summary>
-    Private Shared Sub SelectBuilding(panel As Control, ebbId As Integer)
-        Dim dgEbb = Grid(panel, "dgEbb")
-        Dim row = dgEbb.Rows.Cast(Of DataGridViewRow)().Single(Function(r) Convert.ToString(r.Cells("colEbbID").Value) = CStr(ebbId))
-        dgEbb.CurrentCell = row.Cells("colEbbBez")
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>Shows a tab of the panel, as a click on it does.</summary>
-    Private Shared Sub ShowTab(panel As Control, page As String)
-        Find(Of TabControl)(panel, "TabControl1").SelectedTab = Find(Of TabPage)(panel, page)
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>Types into the filter box: the key, then the new text.</summary>
     Private Shared Sub TypeFilter(panel As Control, text As String, Optional key As Keys = Keys.A)
         Dim txtFilter = Find(Of TextBox)(panel, "txtFilter")
         Invoke(txtFilter, "OnKeyDown", New KeyEventArgs(key))
         txtFilter.Text = text
-    End Sub
-
-    Private Shared Sub Invoke(control As Control, method As String, args As EventArgs)
-        GetType(Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {args})
     End Sub
 
     Private Shared Function LiegTexts(panel As Control) As String()

@@ -69,6 +69,32 @@ Public Module TestHost
         GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {args})
     End Sub
 
+    ''' <summary>Calls a non-public method (e.g. OnKeyDown, OnLinkClicked) as the user's action does.</summary>
+    Public Function Invoke(target As Object, method As String, ParamArray args As Object()) As Object
+        Dim t = target.GetType()
+        While t IsNot Nothing
+            Dim m = t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly)
+            If m IsNot Nothing Then Return m.Invoke(target, args)
+            t = t.BaseType
+        End While
+        Throw New MissingMethodException(method)
+    End Function
+
+    ''' <summary>Selects a building in the panel's list, as a click on its row does.</summary>
+    Public Sub SelectBuilding(panel As Control, ebbId As Integer)
+        Dim dgEbb = Find(Of DataGridView)(panel, "dgEbb")
+        Dim row = dgEbb.Rows.Cast(Of DataGridViewRow)().Single(Function(r) Convert.ToString(r.Cells("colEbbID").Value) = CStr(ebbId))
+        dgEbb.CurrentCell = row.Cells("colEbbBez")
+        row.Selected = True
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Shows a tab page of a form or panel, as a click on it does.</summary>
+    Public Sub ShowTab(parent As Control, page As String)
+        Find(Of TabControl)(parent, "TabControl1").SelectedTab = Find(Of TabPage)(parent, page)
+        Application.DoEvents()
+    End Sub
+
     Private ReadOnly m_dialogs As New List(Of KeyValuePair(Of String, Action(Of Form)))
 
     ''' <summary>When a window of that type name appears, the action gets it once (and may
