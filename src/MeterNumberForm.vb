@@ -44,6 +44,7 @@ Public Class MeterNumberForm
         ElseIf cmbGruppe.Text = "Erdgas" Then
             gruppe = 2
         ElseIf cmbGruppe.Text = "Öl/Flüssiggas" Then
+            gruppe = 3333
         ElseIf cmbGruppe.Text = "Strom" Then
             gruppe = 10
         ElseIf cmbGruppe.Text = "Wasser/Kanal" Then

@@ -721,19 +721,21 @@ Public Class DialogTests
 
 #Region "J18 MeterNumberForm"
 
-    <Fact>
-    Public Sub J18_MeterNumberForm_CreatesAnEntryForGroupAndYear()
+    <Theory>
+    <InlineData("Strom", "10")>
+    <InlineData("Öl/Flüssiggas", "3333")>
+    Public Sub J18_MeterNumberForm_CreatesAnEntryForGroupAndYear(typ As String, gruppe As String)
         Dim ds = FreshDatabase()
         Dim f As New MeterNumberForm(ds, "1")
         f.Show()
         Assert.False(Find(Of Button)(f, "cmdSave").Enabled)
-        Find(Of ComboBox)(f, "cmbGruppe").SelectedItem = "Strom"
+        Find(Of ComboBox)(f, "cmbGruppe").SelectedItem = typ
         Find(Of NumericUpDown)(f, "tbJahr").Value = Now.Year - 2
         Find(Of TextBox)(f, "TextBox1").Text = "ST-9001"
         Find(Of Button)(f, "cmdSave").PerformClick()
         Dim row = Entries(ds, "ST-9001", CStr(Now.Year - 2)).Rows.Cast(Of DataRow)().Single()
         Assert.Equal("1", row("ebbid").ToString())
-        Assert.Equal("10", row("gruppe"))
+        Assert.Equal(gruppe, row("gruppe"))
         Assert.Equal({"Zähler erfolgreich angelegt"}, Messages)
         f.Close()
     End Sub
