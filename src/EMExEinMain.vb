@@ -85,8 +85,9 @@ Partial Public Class EMExEinMain
         ' This needs m_datasource, so it must stay after GetDataSource.
         Dblayer.AddDocCat(m_datasource)
 
-        ' The default year is the previous calendar year. It is set before LoadDaten so the first
-        ' load already uses it.
+        ' The default year, and the latest one to pick, is the previous calendar year. It is set
+        ' before LoadDaten so the first load already uses it.
+        tbJahr.Maximum = Now.Year - 1
         tbJahr.Value = Now.Year - 1
 
         ' Column layouts must exist before LoadDaten binds data, because automatic column
