@@ -692,9 +692,9 @@ Partial Class EMExEinMain
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 25.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 25.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 25.0!))
-        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 27.0!))
-        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 27.0!))
-        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 27.0!))
+        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
+        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
+        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 12.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
@@ -922,7 +922,7 @@ Partial Class EMExEinMain
         Me.TableLayoutPanel2.SetColumnSpan(Me.cmdBezugQuittieren, 2)
         Me.cmdBezugQuittieren.Location = New System.Drawing.Point(797, 159)
         Me.cmdBezugQuittieren.Name = "cmdBezugQuittieren"
-        Me.cmdBezugQuittieren.Size = New System.Drawing.Size(156, 21)
+        Me.cmdBezugQuittieren.Size = New System.Drawing.Size(156, 23)
         Me.cmdBezugQuittieren.TabIndex = 140
         Me.cmdBezugQuittieren.Text = "Bezugsgrößen quittieren"
         Me.cmdBezugQuittieren.UseVisualStyleBackColor = True
@@ -933,7 +933,7 @@ Partial Class EMExEinMain
         Me.TableLayoutPanel2.SetColumnSpan(Me.cmdAdd, 2)
         Me.cmdAdd.Location = New System.Drawing.Point(809, 132)
         Me.cmdAdd.Name = "cmdAdd"
-        Me.cmdAdd.Size = New System.Drawing.Size(144, 21)
+        Me.cmdAdd.Size = New System.Drawing.Size(144, 23)
         Me.cmdAdd.TabIndex = 7
         Me.cmdAdd.Text = "Bezugsgröße hinzufügen"
         Me.cmdAdd.UseVisualStyleBackColor = True
@@ -944,7 +944,7 @@ Partial Class EMExEinMain
         Me.TableLayoutPanel2.SetColumnSpan(Me.cmdCalc, 2)
         Me.cmdCalc.Location = New System.Drawing.Point(878, 105)
         Me.cmdCalc.Name = "cmdCalc"
-        Me.cmdCalc.Size = New System.Drawing.Size(75, 21)
+        Me.cmdCalc.Size = New System.Drawing.Size(75, 23)
         Me.cmdCalc.TabIndex = 143
         Me.cmdCalc.Text = "Berechnen"
         Me.cmdCalc.UseVisualStyleBackColor = True
@@ -955,7 +955,7 @@ Partial Class EMExEinMain
         Me.TableLayoutPanel2.SetColumnSpan(Me.cmdCopy, 2)
         Me.cmdCopy.Location = New System.Drawing.Point(735, 78)
         Me.cmdCopy.Name = "cmdCopy"
-        Me.cmdCopy.Size = New System.Drawing.Size(218, 21)
+        Me.cmdCopy.Size = New System.Drawing.Size(218, 23)
         Me.cmdCopy.TabIndex = 139
         Me.cmdCopy.Text = "Bezugsgrößen vom Vorjahr übernehmen"
         Me.cmdCopy.UseVisualStyleBackColor = True
@@ -1068,7 +1068,7 @@ Partial Class EMExEinMain
         Me.dgReport.Name = "dgReport"
         Me.dgReport.RowHeadersVisible = False
         Me.dgReport.RowHeadersWidth = 15
-        Me.dgReport.RowTemplate.Height = 15
+        Me.dgReport.RowTemplate.Height = 20
         Me.dgReport.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgReport.ShowEditingIcon = False
         Me.dgReport.Size = New System.Drawing.Size(959, 418)
@@ -1113,7 +1113,7 @@ Partial Class EMExEinMain
         Me.dgReportEKZ.Name = "dgReportEKZ"
         Me.dgReportEKZ.RowHeadersVisible = False
         Me.dgReportEKZ.RowHeadersWidth = 15
-        Me.dgReportEKZ.RowTemplate.Height = 15
+        Me.dgReportEKZ.RowTemplate.Height = 20
         Me.dgReportEKZ.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgReportEKZ.ShowEditingIcon = False
         Me.dgReportEKZ.Size = New System.Drawing.Size(959, 418)

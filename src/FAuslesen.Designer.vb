@@ -720,7 +720,7 @@ Partial Class FAuslesen
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 25.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 27.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 27.0!))
-        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 27.0!))
+        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 28.0!))
         Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 27.0!))
         Me.TableLayoutPanel2.Size = New System.Drawing.Size(775, 212)
         Me.TableLayoutPanel2.TabIndex = 139
@@ -935,7 +935,7 @@ Partial Class FAuslesen
         Me.cmdQuittierungBezugAufheben.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmdQuittierungBezugAufheben.Location = New System.Drawing.Point(574, 157)
         Me.cmdQuittierungBezugAufheben.Name = "cmdQuittierungBezugAufheben"
-        Me.cmdQuittierungBezugAufheben.Size = New System.Drawing.Size(198, 21)
+        Me.cmdQuittierungBezugAufheben.Size = New System.Drawing.Size(198, 23)
         Me.cmdQuittierungBezugAufheben.TabIndex = 139
         Me.cmdQuittierungBezugAufheben.Text = "Bezugsgrößenquittierung aufheben"
         Me.cmdQuittierungBezugAufheben.UseVisualStyleBackColor = True
