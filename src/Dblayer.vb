@@ -228,11 +228,11 @@ Public Class Dblayer
         sql &= vbTab & vbTab & "left join T_OBJEKT obj on obj.LIEGID = T_EM_EBB.LIEGID And obj.OBJID = T_EM_EBB.ObjID" & vbCrLf
         sql &= "where 1=1" & vbCrLf
         If pnr <> String.Empty Then
-            sql &= " and ((pnr1='" & pnr.Replace("'", "''") & "' or pnr2='" & pnr.Replace("'", "''") & "')" & vbCrLf
+            sql &= " and (((pnr1='" & pnr.Replace("'", "''") & "' or pnr2='" & pnr.Replace("'", "''") & "')" & vbCrLf
             If UserID <> String.Empty Then
                 sql &= "or (externeUserID like '%" & UserID.Replace("'", "''") & ";%')" & vbCrLf
             End If
-            sql &= " and len(bezeichnung) > 0  and ausblenden<> 1)" & vbCrLf
+            sql &= ") and len(bezeichnung) > 0  and ausblenden<> 1)" & vbCrLf
         End If
         sql &= vbTab & ") as ebb on zae.EBB_ID = ebb.EBB_ID" & vbCrLf
         sql &= "WHERE case when len(isnull(zae.DATUM_BEGINN,'')) <> 12 then NULL else zae.DATUM_BEGINN end is not null" & vbCrLf

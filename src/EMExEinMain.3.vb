@@ -11,7 +11,7 @@ Partial Public Class EMExEinMain
     ''' predecessor has no colEnArt is treated as the first of its block.
     ''' </summary>
     Private Sub FormatGridVerbrauchsreport()
-        ' Any exception ends the whole pass without a message. Cells after the failing one keep
+        ' Any exception ends the whole pass with a message. Cells after the failing one keep
         ' their loaded values.
         Try
             Dim DT As DataTable = dgReport.DataSource
@@ -117,9 +117,9 @@ Partial Public Class EMExEinMain
                             If dgReport.Columns(j).Name = "colAgmeh3" Then
 
                                 If i > 0 Then
-                                    ' Compares unit costs of consecutive years. The current
-                                    ' quantity must be positive and the previous cost present.
-                                    If Not IsDBNull(dgReport.Rows(i).Cells("colSgmeh").Value) AndAlso dgReport.Rows(i).Cells("colSgmeh").Value > 0 AndAlso Not IsDBNull(dgReport.Rows(i - 1).Cells("colSgmko").Value) Then ' GMEH > 0 (Gesamtmenge des Energieträgers abzgl. Hauptzähler,Zählerabweichung usw.)
+                                    ' Compares unit costs of consecutive years. Both quantities
+                                    ' must be positive and the previous cost present.
+                                    If Not IsDBNull(dgReport.Rows(i).Cells("colSgmeh").Value) AndAlso dgReport.Rows(i).Cells("colSgmeh").Value > 0 AndAlso Not IsDBNull(dgReport.Rows(i - 1).Cells("colSgmko").Value) AndAlso Not IsDBNull(dgReport.Rows(i - 1).Cells("colSgmeh").Value) AndAlso dgReport.Rows(i - 1).Cells("colSgmeh").Value > 0 Then ' GMEH > 0 (Gesamtmenge des Energieträgers abzgl. Hauptzähler,Zählerabweichung usw.)
                                         sgmeh2 = dgReport.Rows(i).Cells("colSgmko").Value / dgReport.Rows(i).Cells("colSgmeh").Value 'Energiekosten (Basiswert)
                                         sgmkoAlt = dgReport.Rows(i - 1).Cells("colSgmko").Value / dgReport.Rows(i - 1).Cells("colSgmeh").Value 'Energiekosten Vorjahr*
                                         ' When the energy type changes from the row above, the
@@ -185,7 +185,9 @@ Partial Public Class EMExEinMain
                                     Next
 
                                     'KZ,und KZK berechnen
-
+                                    ' Rows that fail the condition below show 0.00 for both.
+                                    sKZK = 0
+                                    sKZ = 0
                                     If (dgReport.Rows(i).Cells("colEnArt").Value = "E" Or dgReport.Rows(i).Cells("colEnArt").Value = "W" Or dgReport.Rows(i).Cells("colEnArt").Value = "Gesamt") _
                                         AndAlso dgReport.Rows(i).Cells("colm2").Value > 0 _
                                         AndAlso Not IsDBNull(rsHGT.Item("hgt")) _
@@ -236,6 +238,7 @@ Partial Public Class EMExEinMain
             Next
 
         Catch ex As Exception
+            LogHandler.ShowError(GetType(EMExEinMain), "Fehler beim Verbrauchsreport " & ex.Message, ex)
         End Try
     End Sub
 

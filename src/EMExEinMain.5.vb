@@ -233,7 +233,7 @@ Partial Public Class EMExEinMain
                                 dgReportEKZ.Rows(r).Cells("colsgmko").Value = sgmko
                             End If
                             'Prozentzahlen schreiben für den PERIODENVERGLEICH
-                            If dgReportEKZ.Columns(c).Name = "colAgmeh3" AndAlso r > 0 AndAlso Not IsDBNull(dgReportEKZ.Rows(r).Cells("colSgmeh").Value) AndAlso dgReportEKZ.Rows(r).Cells("colSgmeh").Value > 0 AndAlso Not IsDBNull(dgReportEKZ.Rows(r - 1).Cells("colSgmko").Value) Then
+                            If dgReportEKZ.Columns(c).Name = "colAgmeh3" AndAlso r > 0 AndAlso Not IsDBNull(dgReportEKZ.Rows(r).Cells("colSgmeh").Value) AndAlso dgReportEKZ.Rows(r).Cells("colSgmeh").Value > 0 AndAlso Not IsDBNull(dgReportEKZ.Rows(r - 1).Cells("colSgmko").Value) AndAlso Not IsDBNull(dgReportEKZ.Rows(r - 1).Cells("colSgmeh").Value) AndAlso dgReportEKZ.Rows(r - 1).Cells("colSgmeh").Value > 0 Then
                                 Dim sgmko As Double = dgReportEKZ.Rows(r).Cells("colSgmko").Value / dgReportEKZ.Rows(r).Cells("colSgmeh").Value
                                 Dim sgmkoVor1 As Double = dgReportEKZ.Rows(r - 1).Cells("colSgmko").Value / dgReportEKZ.Rows(r - 1).Cells("colSgmeh").Value
                                 Dim sgmkoVor2 As Double
@@ -273,8 +273,8 @@ Partial Public Class EMExEinMain
                                             dgReportEKZ.Rows(r).Cells("colm2").Value = dr.Item("menge")
                                         End If
                                     Next
-                                    Dim kzk As Double
-                                    Dim kz As Double
+                                    Dim kzk As Double = 0
+                                    Dim kz As Double = 0
                                     ' Indicators are computed only for energy types E, W and
                                     ' Gesamt, with an area above zero and HGT above zero.
                                     If (dgReportEKZ.Rows(r).Cells("colEnArt").Value = "E" Or dgReportEKZ.Rows(r).Cells("colEnArt").Value = "W" Or dgReportEKZ.Rows(r).Cells("colEnArt").Value = "Gesamt") AndAlso

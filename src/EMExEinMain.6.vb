@@ -186,7 +186,7 @@ Partial Public Class EMExEinMain
                 MsgBox("Userzuweisung durch", MsgBoxStyle.Information)
             End If
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(EMExEinMain), "Fehler beim Anlegen der Userrechte " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 

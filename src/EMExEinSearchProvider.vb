@@ -97,13 +97,13 @@ Public Class EMExEinSearchProvider
                         For Each row As DataRow In dt.Rows
                             Try
                                 ' Each row is checked against the policy of its own site (LIEGID).
-                                ' If the lookup throws, the row is kept.
+                                ' If the lookup throws, the row is removed as well.
                                 Dim rp As Secure.Interface.ISecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("EnergiemanagementExterneEingabe", row.Item("LIEGID").ToString & "")
                                 If Not rp.AllowRead Then
                                     deleteRows.Add(row)
                                 End If
                             Catch ex As Exception
-
+                                deleteRows.Add(row)
                             End Try
                         Next
                         For Each row As DataRow In deleteRows 'Löschen erst nach der ersten Schleife, da das Entfernen von Zeilen die Aufzählung stört.

@@ -39,12 +39,13 @@ Partial Public Class EMExEinMain
                 Dim rowsToRemove As New ArrayList
                 For Each r As DataRow In dt.Rows
                     Try
-                        ' If the policy lookup throws, the row stays in the list.
+                        ' If the policy lookup throws, the row is removed as well.
                         Dim policy = TORTERIO.Security.DRARALIOSecurity.DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(Me.ProvidedName, r.Item("LIEGID").ToString())
                         If Not policy.AllowRead Then
                             rowsToRemove.Add(r)
                         End If
                     Catch ex As Exception
+                        rowsToRemove.Add(r)
                     End Try
                 Next
 
@@ -266,6 +267,7 @@ Partial Public Class EMExEinMain
 
                 tbTel.Text = rEbb("telefon").ToString()
                 tbErsterTel.Text = ""
+                tbZweiterTel.Text = ""
                 If IsDBNull(rEbb("pnr1")) OrElse rEbb("pnr1") = String.Empty Then 'string.empty wenn in datasource bei grid das system.dbnull in string convertiert wird
                     tbEmail.Text = rEbb("email").ToString()
                     tbErsteVerantwortlicher.Text = rEbb("verantwortlich1").ToString()
@@ -322,12 +324,18 @@ Partial Public Class EMExEinMain
                 Else
                     strSQL = "select ident,erw.HauptNrBez as  hauptnummer,klappe from t_fms_person left join T_telvz_vwMitarbeiterErw erw on  " &
                                             " right('000' + erw.Id,7) = T_FMS_Person.PNR where t_fms_person.pnr='" & rEbb("pnr2").ToString().Replace("'", "''") & "'"
-                    Dim rVerant2 As DataRow = m_datasource.RunQuery(strSQL).Rows(0)
-                    tbZweiterVerantwortlicher.Text = rVerant2("ident").ToString().Trim()
-                    tbZweiterVerantwortlicher.Tag = rEbb("pnr2")
+                    Dim rPerson2 As DataTable = m_datasource.RunQuery(strSQL)
+                    If rPerson2.Rows.Count > 0 Then
+                        Dim rVerant2 As DataRow = rPerson2.Rows(0)
+                        tbZweiterVerantwortlicher.Text = rVerant2("ident").ToString().Trim()
+                        tbZweiterVerantwortlicher.Tag = rEbb("pnr2")
 
-                    If rVerant2("hauptnummer").ToString() <> String.Empty Then
-                        tbZweiterTel.Text = rVerant2("hauptnummer") & " / " & rVerant2("klappe")
+                        If rVerant2("hauptnummer").ToString() <> String.Empty Then
+                            tbZweiterTel.Text = rVerant2("hauptnummer") & " / " & rVerant2("klappe")
+                        End If
+                    Else
+                        tbZweiterVerantwortlicher.Text = ""
+                        tbZweiterVerantwortlicher.Tag = ""
                     End If
                 End If
 

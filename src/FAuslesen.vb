@@ -124,17 +124,17 @@ Public Class FAuslesen
                     ' Each group name is looked up in the database once and the result is cached
                     ' in typgruppeDic. A name that is not found is not cached, so it is queried
                     ' again for the next type of that group.
-                    If Not typgruppeDic.ContainsKey(dr("typgruppe")) Then
+                    If Not typgruppeDic.ContainsKey(dr("typgruppe").ToString()) Then
                         Dim parentid = m_ds.GetValue("select typ_id from t_em_ebbtyp where typbezeichnung='" + dr("typgruppe").ToString().Replace("'", "''") + "'")
 
                         If parentid IsNot Nothing Then
-                            typgruppeDic.Add(dr("typgruppe"), CInt(parentid))
+                            typgruppeDic.Add(dr("typgruppe").ToString(), CInt(parentid))
                         End If
 
                     End If
 
-                    If typgruppeDic.ContainsKey(dr("typgruppe")) Then
-                        Dim ebbTypNode As New EbbTypNode(CInt(dr("typ_id")), typgruppeDic.Item(dr("typgruppe")), dr)
+                    If typgruppeDic.ContainsKey(dr("typgruppe").ToString()) Then
+                        Dim ebbTypNode As New EbbTypNode(CInt(dr("typ_id")), typgruppeDic.Item(dr("typgruppe").ToString()), dr)
                         m_EbbTypNodes.Add(ebbTypNode.ID, ebbTypNode)
                     Else
                         Dim ebbTypNode As New EbbTypNode(CInt(dr("TYP_ID")), 1, dr)
@@ -161,8 +161,8 @@ Public Class FAuslesen
 
             ' Above group level 100 read access is checked per building. Rows are collected first
             ' and removed afterwards, because removing rows from dt.Rows inside the For Each over
-            ' it would break the enumeration. If the check itself throws, the row stays in the
-            ' list.
+            ' it would break the enumeration. If the check itself throws, the row is removed as
+            ' well.
             If m_secPolicy.GroupLevel > 100 Then
                 Dim zur_loeschen As New ArrayList
                 For Each dr As DataRow In dt.Rows
@@ -173,7 +173,7 @@ Public Class FAuslesen
                             zur_loeschen.Add(dr)
                         End If
                     Catch ex As Exception
-
+                        zur_loeschen.Add(dr)
                     End Try
                 Next
 

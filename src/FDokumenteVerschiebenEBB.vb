@@ -55,8 +55,9 @@ Public Class FDokumenteVerschiebenEBB
 
                 ' rkv_id is split on "-" and the new ID needs at least four parts with a numeric
                 ' second part. Example: "12-345-A-B" gives property "12" and ebb_id 345. A shorter
-                ' or non-numeric ID throws, which stops the whole load before the grid is bound.
+                ' or non-numeric ID gets no new ID, and the row stays listed as it is.
                 Dim aaa = objdr("rkv_id").ToString.Split("-"c)
+                If aaa.Length < 4 OrElse Not IsNumeric(aaa(1)) Then Continue For
                 Dim lieg_id = aaa(0)
                 Dim ebb_id As Integer = CInt(aaa(1))
                 Dim strqry = "select distinct liegid as lieg_id  from t_em_ebb where ebb_id=" & ebb_id & " "

@@ -181,6 +181,8 @@ Public Class FEingabe
                 cmdAdd.Enabled = True
                 dgEingabe.ReadOnly = False
             End If
+            ' Review mode and missing write rights apply again after every reload.
+            LoadBerechtigung()
 
         Catch ex As Exception
             Call LogError(GetType(FEingabe), "Fehler beim Laden der Daten", ex)
@@ -302,7 +304,7 @@ Public Class FEingabe
                 Dim dgr As DataGridViewRow
                 dgr = dgEingabe.Rows(e.RowIndex)
 
-                If dgEingabe.Columns(e.ColumnIndex).Name = "colDelete" Then
+                If dgEingabe.Columns(e.ColumnIndex).Name = "colDelete" AndAlso Not dgEingabe.ReadOnly AndAlso m_SecPolicy.AllowWrite Then
                     If MsgBox("Wollen Sie den Eintrag wirklich löschen?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                         ' This deletes in the database right away and then reloads. Unsaved edits
                         ' in other rows are replaced by the stored values, while cmdSave keeps its
@@ -501,13 +503,13 @@ Public Class FEingabe
     End Sub
 
     Private Sub HandleKeyPressEvent(sender As Object, e As DataGridViewEditingControlShowingEventArgs, columnName As String)
+        ' The editing TextBox is reused between cells, so the handler is removed first: other
+        ' columns get the box without it, and it never fires twice.
+        Dim txt As TextBox = TryCast(e.Control, TextBox)
+        If txt IsNot Nothing Then RemoveHandler txt.KeyPress, AddressOf txt_KeyPress
         ' CurrentCell is set whenever an editing control is shown.
         If (dgEingabe.CurrentCell.ColumnIndex = dgEingabe.Columns(columnName).Index) Then
-            Dim txt As TextBox = TryCast(e.Control, TextBox)
             If txt IsNot Nothing Then
-                ' The editing TextBox is reused between cells, so the handler is removed before it
-                ' is added to avoid firing twice.
-                RemoveHandler txt.KeyPress, AddressOf txt_KeyPress
                 AddHandler txt.KeyPress, AddressOf txt_KeyPress
             End If
         End If

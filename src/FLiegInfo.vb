@@ -50,6 +50,8 @@ Public Class FLiegInfo
                 Me.tbPLZ.Text = Adr("plz").ToString
 
                 Me.tbTel.Text = Adr("telefon").ToString
+                ' The stored e-mail, unless the first person's department has one (below).
+                Me.tbEmail.Text = Adr("email").ToString
                 ' OrElse keeps the string comparison from running on DBNull. Without a person
                 ' number, the stored name and extension are shown as entered.
                 If IsDBNull(Adr("pnr1")) OrElse Adr("pnr1") = String.Empty Then
@@ -59,16 +61,21 @@ Public Class FLiegInfo
                     Me.tbErsterTel.Text = Adr("dwv1").ToString
                 Else
                     sSQL = "select ident,erw.HauptNrBez as hauptnummer,klappe from t_fms_person left join T_telvz_vwMitarbeiterErw erw on  erw.Id = T_FMS_Person.PNR where t_fms_person.pnr='" & Adr("pnr1").ToString.Replace("'", "''") & "'"
-                    ' If the directory has no person for this number, Rows(0) throws and the Catch
-                    ' below ends loading, so the remaining fields keep whatever they had.
-                    Dim person As DataRow = m_ds.RunQuery(sSQL).Rows(0)
-                    Me.tbErsteVerantwortlicher.Text = person("ident").ToString.Trim
-                    Me.tbErsteVerantwortlicher.Tag = Adr("pnr1")
-                    If Not person("hauptnummer").ToString = String.Empty Then
-                        ' Main number and extension are joined, so "1234" and "56" give "1234 /
-                        ' 56".
-                        Me.tbErsterTel.Text = person("hauptnummer") & " / " & person("klappe")
-                        Me.tbErsterTel.BackColor = Color.Khaki
+                    ' If the directory has no person for this number, the stored name is shown as
+                    ' entered.
+                    Dim dtPerson As DataTable = m_ds.RunQuery(sSQL)
+                    If dtPerson.Rows.Count > 0 Then
+                        Dim person As DataRow = dtPerson.Rows(0)
+                        Me.tbErsteVerantwortlicher.Text = person("ident").ToString.Trim
+                        Me.tbErsteVerantwortlicher.Tag = Adr("pnr1")
+                        If Not person("hauptnummer").ToString = String.Empty Then
+                            ' Main number and extension are joined, so "1234" and "56" give "1234 /
+                            ' 56".
+                            Me.tbErsterTel.Text = person("hauptnummer") & " / " & person("klappe")
+                            Me.tbErsterTel.BackColor = Color.Khaki
+                        End If
+                    Else
+                        Me.tbErsteVerantwortlicher.Text = Adr("verantwortlich1").ToString
                     End If
 
                     'Verantwortlicher per EMail suchen:
@@ -76,7 +83,7 @@ Public Class FLiegInfo
                     ' The e-mail comes from the department of the first responsible person, and
                     ' only the first row is taken.
                     Dim dtMail As DataTable = m_ds.RunQuery(asSQL)
-                    If dtMail.Rows.Count > 0 Then
+                    If dtMail.Rows.Count > 0 AndAlso dtMail.Rows(0)("email").ToString <> String.Empty Then
                         Me.tbEmail.Text = dtMail.Rows(0)("email").ToString
                     End If
 
@@ -98,11 +105,16 @@ Public Class FLiegInfo
                 Else
 
                     sSQL = "select ident,erw.HauptNrBez as  hauptnummer,klappe from t_fms_person left join T_telvz_vwMitarbeiterErw erw on  erw.Id = T_FMS_Person.PNR where t_fms_person.pnr='" & Adr("pnr2").ToString.Replace("'", "''") & "'"
-                    Dim person As DataRow = m_ds.RunQuery(sSQL).Rows(0)
-                    Me.tbZweiterVerantwortlicher.Text = person("ident").ToString.Trim
-                    Me.tbZweiterVerantwortlicher.Tag = Adr("pnr2")
-                    If Not person("hauptnummer").ToString = String.Empty Then
-                        Me.tbZweiterTel.Text = person("hauptnummer") & " / " & person("klappe")
+                    Dim dtPerson As DataTable = m_ds.RunQuery(sSQL)
+                    If dtPerson.Rows.Count > 0 Then
+                        Dim person As DataRow = dtPerson.Rows(0)
+                        Me.tbZweiterVerantwortlicher.Text = person("ident").ToString.Trim
+                        Me.tbZweiterVerantwortlicher.Tag = Adr("pnr2")
+                        If Not person("hauptnummer").ToString = String.Empty Then
+                            Me.tbZweiterTel.Text = person("hauptnummer") & " / " & person("klappe")
+                        End If
+                    Else
+                        Me.tbZweiterVerantwortlicher.Text = Adr("verantwortlich2").ToString
                     End If
 
                 End If
@@ -115,6 +127,7 @@ Public Class FLiegInfo
             End If
 
         Catch ex As Exception
+            TORTERIO.LogHandler.ShowError(GetType(FLiegInfo), "Fehler beim Laden der Daten " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 

@@ -158,13 +158,15 @@ Public Class DblayerTests
     End Sub
 
     ''' <summary>A WHERE filter as the search framework builds it (its parameters named @spN),
-    ''' without and with the user's PNR and ID.</summary>
+    ''' without and with the user's PNR and ID; with either, the hidden building 6 (meter 601,
+    ''' the user's PNR) is left out.</summary>
     <Theory>
-    <InlineData("", "", "102,303,402,501")>
+    <InlineData("", "", "102,303,402,501,601")>
     <InlineData("0004711", "", "102,303")>
     <InlineData("0004711", "7", "102,303,402")>
     Public Sub J16_GetSearchProviderData_FilterAndUserLimitRows(pnr As String, userId As String, expected As String)
         Dim ds = FreshDatabase()
+        ds.ExcecuteNonQuery("insert into T_EM_ZAEHLER (ZAEHLER_ID, ZAEHLER_NR, ZAEHLER_NAME, EBB_ID, gruppe, energietraeger, TARIF_ID, ZAEHL_JA, DATUM_BEGINN, DATUM_ENDE) values (601, 'ST-6001', 'Strom Lager', 6, 10, 3, 3, 'J', '201501010000', '')")
         Dim pars As New List(Of DbParameter) From {ds.GetNewParameter("@sp0", "2025"), ds.GetNewParameter("@sp1", "2025"), ds.GetNewParameter("@sp2", "%Strom%")}
         Dim dt = GarlaRen.Dblayer.GetSearchProviderData(ds, pnr, userId, "yr.Jahr >= @sp0 AND yr.Jahr <= @sp1 AND t_em_energie.name LIKE @sp2", pars)
         Assert.Equal(expected, DistinctSorted(dt, "Zaehler_id"))

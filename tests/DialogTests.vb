@@ -212,6 +212,21 @@ Public Class DialogTests
         f.Close()
     End Sub
 
+    ''' <summary>Acknowledged entries (101) and a user without write right keep their rows.</summary>
+    <Theory>
+    <InlineData("101", "True", 2)>
+    <InlineData("103", "False", 1)>
+    Public Sub J17_FEingabe_DeleteOnlyUnlockedWithWriteRight(zaehlerId As String, writeRight As String, count As Integer)
+        Dim ds = FreshDatabase()
+        TORTERIO.HostSettings.Values("Policy.EnergiemanagementExterneEingabe.AllowWrite") = writeRight
+        Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", zaehlerId, "20")
+        Answer(DialogResult.Yes)
+        ClickCell(Find(Of DataGridView)(f, "dgEingabe"), "colDelete", 0)
+        Assert.Equal(count, Entries(ds, zaehlerId, Year).Rows.Count)
+        Assert.Empty(Messages)
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub J17_FEingabe_AcknowledgeLocksTheEntries()
         Dim ds = FreshDatabase()
@@ -375,6 +390,11 @@ Public Class DialogTests
         Assert.False(Find(Of Button)(f, "cmdAdd").Visible)
         Assert.False(Find(Of Button)(f, "cmdQuittieren").Enabled)
         Assert.True(Find(Of ComboBox)(f, "cmbStatus").Enabled)
+        ' A revoke reloads the entries; the review stays read-only.
+        Answer(DialogResult.Yes)
+        Find(Of Button)(f, "cmdQuittierungAufheben").PerformClick()
+        Assert.True(Find(Of DataGridView)(f, "dgEingabe").ReadOnly)
+        Assert.False(Find(Of Button)(f, "cmdQuittieren").Enabled)
         f.Close()
     End Sub
 
@@ -691,10 +711,11 @@ Public Class DialogTests
     <InlineData("Gymnasium", "Schule", "EBB-Gebäudepool\Schule\Gymnasium")>
     <InlineData("Hort", "Kinderbetreuung", "EBB-Gebäudepool\Hort")>
     <InlineData("Sport und Freizeit", "Sport und Freizeit", "EBB-Gebäudepool\Sport und Freizeit")>
+    <InlineData("Lager", Nothing, "EBB-Gebäudepool\Lager")>
     Public Sub J19_FAuslesen_TreeGroupRule(name As String, gruppe As String, path As String)
         Dim ds = FreshDatabase()
         ds.ExcecuteNonQuery("insert into T_EM_EBBTYP (typ_id, typbezeichnung, typgruppe) values (50, @p0, @p1)",
-                            {ds.GetNewParameter("@p0", name), ds.GetNewParameter("@p1", gruppe)})
+                            {ds.GetNewParameter("@p0", name), ds.GetNewParameter("@p1", If(gruppe, CObj(DBNull.Value)))})
         Dim f = OpenAuslesen(ds)
         Assert.Empty(Messages)
         Dim nodes = AllNodes(Find(Of TreeView)(f, "trvPool").Nodes).ToList()
@@ -705,11 +726,14 @@ Public Class DialogTests
         f.Close()
     End Sub
 
-    <Fact>
-    Public Sub J19_FAuslesen_TreeLeavesOutBuildingsWithoutReadRight()
+    ''' <summary>A read right that cannot be read counts as none.</summary>
+    <Theory>
+    <InlineData("False")>
+    <InlineData("unlesbar")>
+    Public Sub J19_FAuslesen_TreeLeavesOutBuildingsWithoutReadRight(readRight As String)
         Dim ds = FreshDatabase()
         TORTERIO.HostSettings.Values("Policy.EnergiemanagementExterneEingabe.GroupLevel") = "200"
-        TORTERIO.HostSettings.Values("Policy.EnergiemanagementExterneEingabe@100002.AllowRead") = "False"
+        TORTERIO.HostSettings.Values("Policy.EnergiemanagementExterneEingabe@100002.AllowRead") = readRight
         Dim f = OpenAuslesen(ds)
         Dim names = AllNodes(Find(Of TreeView)(f, "trvPool").Nodes).Select(Function(n) n.Text).ToList()
         Assert.DoesNotContain("Volksschule Am Bach", names)
@@ -850,14 +874,18 @@ Public Class DialogTests
         Return grid.Rows(RowOf(grid, "colDocID", CStr(docId)))
     End Function
 
+    ''' <summary>A document whose rkv_id has no EBB part (5006) is listed without a new one.</summary>
     <Fact>
     Public Sub J22_DocumentsMenu_ListsDocumentsWithOldAndNewRkvId()
-        FreshDatabase()
+        Dim ds = FreshDatabase()
+        ds.ExcecuteNonQuery("insert into ixDoc (id, name, label, ext, path) values (5006, 'Altakt.pdf', 'Altakt', 'pdf', 'L:\FM_VIEW\GBM')")
+        ds.ExcecuteNonQuery("insert into T_DOC_EXT (DocID, bezeichnung, CategoryID, WID, rkv_id) values (5006, 'Altakt', 1745, 10, 'ALTAKT')")
         Dim panel = ShowPanel()
         Dim f = OpenDocumentMover(panel)
         Assert.NotNull(f)
         Dim grid = Find(Of DataGridView)(f, "dgEbb")
-        Assert.Equal({"5001", "5002", "5003", "5004", "5005"}, Column(grid, "colDocID").OrderBy(Function(x) x))
+        Assert.Equal({"5001", "5002", "5003", "5004", "5005", "5006"}, Column(grid, "colDocID").OrderBy(Function(x) x))
+        Assert.Equal({"ALTAKT", ""}, {DocRow(grid, 5006).Cells("colalteRkvID").Value, DocRow(grid, 5006).Cells("colneueRkvID").Value})
         Dim moved = DocRow(grid, 5003)
         Assert.Equal("100002-3-301-2025", moved.Cells("colalteRkvID").Value)
         Assert.Equal("100003-3-301-2025", moved.Cells("colneueRkvID").Value)
@@ -1038,6 +1066,25 @@ Public Class DialogTests
         Assert.Equal("0664 7777777", row("tel1"))
         Assert.Equal("7", row("chuid").ToString())
         Assert.False(save.Enabled)
+        Assert.Equal({"Speicherung erfolgreich. "}, Messages)
+        f.Close()
+    End Sub
+
+    ''' <summary>The stored e-mail without a first person (8) or a department e-mail (2); a PNR
+    ''' the directory lacks keeps the stored names, phones and e-mail, and saving writes them.</summary>
+    <Theory>
+    <InlineData(8, Nothing, "kiga@musterstadt.at|Huber Anna|0732 7070-601||")>
+    <InlineData(2, Nothing, "vs-bach@musterstadt.at|Berger Eva|0664 1234567|Weber Karl (Schulwart)|0664 7654321")>
+    <InlineData(2, "0009999", "vs-bach@musterstadt.at||0664 1234567|Weber Karl (Schulwart)|0664 7654321")>
+    Public Sub J24_FLiegInfo_KeepsTheStoredContacts(ebbId As Integer, pnr1 As String, shown As String)
+        Dim ds = FreshDatabase()
+        If pnr1 IsNot Nothing Then ds.ExcecuteNonQuery("update T_EM_EBB set pnr1 = @p0, pnr2 = @p0 where ebb_id = 2", {ds.GetNewParameter("@p0", pnr1)})
+        Dim f As New FLiegInfo(ds, ebbId)
+        f.Show()
+        Assert.Equal(shown, String.Join("|", {"tbEmail", "tbErsteVerantwortlicher", "tbErsterTel", "tbZweiterVerantwortlicher", "tbZweiterTel"}.Select(Function(n) Find(Of TextBox)(f, n).Text)))
+        Find(Of Button)(f, "cmdSave").PerformClick()
+        Dim row = ds.RunQuery("select * from T_EM_ENERGIE_EXTERNE_EINGABE_LIEGINFO").Rows(0)
+        Assert.Equal(shown.Split("|"c)(0), row("emailadresse"))
         Assert.Equal({"Speicherung erfolgreich. "}, Messages)
         f.Close()
     End Sub

@@ -286,6 +286,19 @@ Public Class HostServiceTests
         panel.ParentForm.Close()
     End Sub
 
+    ''' <summary>A database error on the way is shown, not dropped.</summary>
+    <Fact>
+    Public Sub J14_UserRights_DatabaseErrorIsShown()
+        Dim ds = FreshDatabase()
+        Dim panel = ShowPanel()
+        ds.ExcecuteNonQuery("drop table ixxtab")
+        Answer(DialogResult.Yes)
+        Member(Of ToolStripMenuItem)(panel, "cmnuUser").PerformClick()
+        Assert.Equal(2, Messages.Count)
+        Assert.StartsWith("Fehler beim Anlegen der Userrechte", Messages(1))
+        panel.ParentForm.Close()
+    End Sub
+
     <Fact>
     Public Sub J14_UserRights_NoAnswerWritesNothing()
         Dim ds = FreshDatabase()
@@ -367,15 +380,17 @@ Public Class HostServiceTests
         Assert.Empty(Messages)
     End Sub
 
+    ''' <summary>A Liegenschaft's read right that cannot be read ("unlesbar") counts as none.</summary>
     <Theory>
-    <InlineData("100", "500", "100001", "1,2,3,4,5,8")>
-    <InlineData("200", "500", "", "1,3,4")>
-    <InlineData("200", "9999", "100001", "2,3,4,5,8")>
-    Public Sub J16_Search_SecurityLevelChoosesBuildings(level As String, supplierLevel As String, unreadableLiegenschaft As String, expected As String)
+    <InlineData("100", "500", "100001", "False", "1,2,3,4,5,8")>
+    <InlineData("200", "500", "", "False", "1,3,4")>
+    <InlineData("200", "9999", "100001", "False", "2,3,4,5,8")>
+    <InlineData("200", "9999", "100001", "unlesbar", "2,3,4,5,8")>
+    Public Sub J16_Search_SecurityLevelChoosesBuildings(level As String, supplierLevel As String, unreadableLiegenschaft As String, readRight As String, expected As String)
         Dim ds = FreshDatabase()
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe.GroupLevel") = level
         HostSettings.Values("Policy.EnergiemanagementExterneEingabeDatenlieferant.GroupLevel") = supplierLevel
-        If unreadableLiegenschaft <> "" Then HostSettings.Values("Policy.EnergiemanagementExterneEingabe@" & unreadableLiegenschaft & ".AllowRead") = "False"
+        If unreadableLiegenschaft <> "" Then HostSettings.Values("Policy.EnergiemanagementExterneEingabe@" & unreadableLiegenschaft & ".AllowRead") = readRight
         Dim provider As New GarlaRen.EMExEinSearchProvider(ds)
         SetValue(provider, "vonJahr", CStr(LastYear))
         SetValue(provider, "bisJahr", CStr(LastYear))

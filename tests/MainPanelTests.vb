@@ -35,16 +35,17 @@ Public Class MainPanelTests
 
     ''' <summary>Above level 100: with the supplier policy below 9999 the buildings of the
     ''' user's PNR (1, 3) or ID (4: externeUserID '7;'); at 9999 every building whose
-    ''' Liegenschaft policy allows reading.</summary>
+    ''' Liegenschaft policy allows reading (a policy that cannot be read allows nothing).</summary>
     <Theory>
-    <InlineData("500", "", "4,3,1")>
-    <InlineData("9999", "100001,100004", "8,3,5,2")>
-    Public Sub J01_Start_AboveLevel100_ListsBuildingsBySupplierPolicy(supplierLevel As String, unreadable As String, expected As String)
+    <InlineData("500", "", "False", "4,3,1")>
+    <InlineData("9999", "100001,100004", "False", "8,3,5,2")>
+    <InlineData("9999", "100001,100004", "unlesbar", "8,3,5,2")>
+    Public Sub J01_Start_AboveLevel100_ListsBuildingsBySupplierPolicy(supplierLevel As String, unreadable As String, readRight As String, expected As String)
         FreshDatabase()
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe.GroupLevel") = "200"
         HostSettings.Values("Policy.EnergiemanagementExterneEingabeDatenlieferant.GroupLevel") = supplierLevel
         For Each liegId In unreadable.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
-            HostSettings.Values("Policy.EnergiemanagementExterneEingabe@" & liegId & ".AllowRead") = "False"
+            HostSettings.Values("Policy.EnergiemanagementExterneEingabe@" & liegId & ".AllowRead") = readRight
         Next
         Dim panel = ShowPanel()
         Assert.Equal(expected.Split(","c), Column(Grid(panel, "dgEbb"), "colEbbID"))
@@ -294,6 +295,24 @@ Public Class MainPanelTests
         panel.ParentForm.Close()
     End Sub
 
+    ''' <summary>The second person's name and phone are the selected building's: a person
+    ''' without directory number has no phone, an unknown PNR gives neither.</summary>
+    <Fact>
+    Public Sub J04_SelectBuilding_SecondPersonNotFromThePreviousBuilding()
+        Dim ds = FreshDatabase()
+        Exec(ds, "update T_EM_EBB set pnr2 = @p where ebb_id = 3", "@p", "0004714")
+        Exec(ds, "update T_EM_EBB set pnr2 = @p where ebb_id = 5", "@p", "0009999")
+        Dim panel = ShowPanel()
+        For Each expected In {({3, "Lang Peter", ""}), ({5, "", ""})}
+            SelectBuilding(panel, 1)
+            SelectBuilding(panel, CInt(expected(0)))
+            Dim t = LiegTexts(panel)
+            Assert.Equal({CStr(expected(1)), CStr(expected(2))}, {t(8), t(9)})
+        Next
+        Assert.Empty(Messages)
+        panel.ParentForm.Close()
+    End Sub
+
     ''' <summary>Without write right the reference-size buttons stay off for every building.</summary>
     <Fact>
     Public Sub J04_SelectBuilding_WithoutWriteRight_KeepsReferenceSizeButtonsOff()
@@ -347,6 +366,37 @@ Public Class MainPanelTests
         SelectBuilding(panel, If(ebbId = 1, 2, 1))
         SelectBuilding(panel, ebbId)
         Assert.Equal(Color.FromName(colour), Find(Of Panel)(panel, "panelAbgeschlossenZ").BackColor)
+        panel.ParentForm.Close()
+    End Sub
+
+    ''' <summary>Water rows (no indicators) show 0,00 as KZ and KZK, not the row before's; a
+    ''' year without quantity before a year with one stops neither report.</summary>
+    <Fact>
+    Public Sub J04_Reports_WaterRowsWithoutQuantityKeepTheirOwnFigures()
+        Dim ds = FreshDatabase()
+        For Each view In {"Q_SU_VB", "Q_SU_VB_EKZ"}
+            ds.ExcecuteNonQuery("insert into " & view & " (EBB_ID, ZAEHLER_ID, JAHR, GMEH, GMKO, GMKONETTO, Tage, T) values (1, 103, 2024, NULL, 500, 420, 366, 1), (1, 103, 2025, 1200, 2400, 2000, 365, 1)")
+        Next
+        Dim panel = ShowPanel()
+        SelectBuilding(panel, 1)
+        For Each report In {"dgReport", "dgReportEKZ"}
+            Dim dg = Grid(panel, report)
+            Assert.Equal({"E", "E", "E", "", "W", "W", "W", "", "WA", "WA"}, Column(dg, "colEnArt"))
+            Assert.Equal({"0,00", "0,00"}, {CStr(dg.Rows(8).Cells("colKZ").FormattedValue), CStr(dg.Rows(8).Cells("colKZK").FormattedValue)})
+            Assert.Equal("3420", CStr(dg.Rows(9).Cells("colHGT").FormattedValue))
+        Next
+        Assert.Empty(Messages)
+        panel.ParentForm.Close()
+    End Sub
+
+    ''' <summary>A year without costs cannot be computed: the report says so.</summary>
+    <Fact>
+    Public Sub J04_Reports_ErrorWhileComputingIsShown()
+        Dim ds = FreshDatabase()
+        ds.ExcecuteNonQuery("update Q_SU_VB set GMKO = NULL where ZAEHLER_ID = 102 and JAHR = 2024")
+        Dim panel = ShowPanel()
+        SelectBuilding(panel, 1)
+        Assert.Contains(Messages, Function(m) m.StartsWith("Fehler beim Verbrauchsreport"))
         panel.ParentForm.Close()
     End Sub
 
