@@ -46,7 +46,7 @@ Public Class CalendarColumn
             Return MyBase.CellTemplate
         End Get
         Set(ByVal value As DataGridViewCell)
-            If value IsNot Nothing AndAlso Not value.[GetType]().IsAssignableFrom(GetType(CalendarCell)) Then
+            If value IsNot Nothing AndAlso Not GetType(CalendarCell).IsAssignableFrom(value.[GetType]()) Then
                 Throw New InvalidCastException("Must be a CalendarCell")
             End If
             MyBase.CellTemplate = value
@@ -88,11 +88,12 @@ Public Class CalendarCell
 
         Try
             ' Set the default value
-            If Me.Value.ToString <> String.Empty Then
+            If IsDate(Me.Value) Then
                 calendarControl.Value = CDate(Me.Value.ToString)
             Else
                 ' The shadowed setter turns Nothing into the current date, because a
-                ' DateTimePicker cannot hold an empty value.
+                ' DateTimePicker cannot hold an empty value. An empty cell or text that is no
+                ' date starts there too, not at the last edited cell's date.
                 calendarControl.Value = Nothing
             End If
         Catch ex As Exception

@@ -404,6 +404,7 @@ Public Class Dblayer
             End If
 
         Catch ex As Exception
+            MsgBox("Fehler beim Kopieren der Daten." & ex.Message, MsgBoxStyle.Information)
             Return False
         End Try
     End Function

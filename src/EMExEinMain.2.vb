@@ -57,7 +57,7 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
         ' The sum row is recognised only by the label "SUMME:" in colBenennung. It gets a bold
         ' font and no delete icon, so that label must stay unique to the sum row.
         If EnergietraegerID = "SUMME:" Then
-            dgBezugsgroessen.Rows(e.RowIndex).DefaultCellStyle.Font = New Drawing.Font("Arial", 9, FontStyle.Bold)
+            If dgBezugsgroessen.Rows(e.RowIndex).DefaultCellStyle.Font Is Nothing Then dgBezugsgroessen.Rows(e.RowIndex).DefaultCellStyle.Font = New Drawing.Font("Arial", 9, FontStyle.Bold)
 
             If dgBezugsgroessen.Columns(e.ColumnIndex).Name = "colDelete" Then
                 e.Value = My.Resources.blank_gif
@@ -150,8 +150,8 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
             ' 36 is question icon plus Yes/No buttons, and 64 used elsewhere is the information
             ' icon.
             If MsgBox("Wollen Sie die Bezugsgrößen vom Vorjahr übernehmen?", 36) = MsgBoxResult.Yes Then
-                ' The source year is always the selected year minus one. A failed copy shows no
-                ' message and does not reload the grid.
+                ' The source year is always the selected year minus one. A failed copy does not
+                ' reload the grid.
                 If Dblayer.CopyBezugsgroessen(m_datasource, m_EbbID, CStr(tbJahr.Value - 1), CStr(tbJahr.Value), m_UID) Then
                     MsgBox("Kopieren der Daten erfolgreich", 64)
                     LoadDatenBezug(m_EbbID)
@@ -359,6 +359,7 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
                     eingabeForm.StartPosition = FormStartPosition.CenterParent
                     eingabeForm.ShowDialog()
+                    eingabeForm.Dispose()
 
 
                     ''neu laden
@@ -440,7 +441,7 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
                     End Try
             End Select
         Catch ex As Exception
-            'nichts tun
+            LogHandler.LogError(GetType(EMExEinMain), "Fehler beim Zähler", ex)
         End Try
     End Sub
 

@@ -39,6 +39,7 @@ Partial Public Class EMExEinMain
             reportWindow.StartPosition = FormStartPosition.CenterScreen
             reportWindow.Show()
         Catch ex As Exception
+            TORTERIO.LogHandler.ShowError(GetType(EMExEinMain), "Fehler beim Öffnen der Berichte " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 
@@ -319,6 +320,7 @@ Partial Public Class EMExEinMain
                 Next
             Next
         Catch ex As Exception
+            TORTERIO.LogHandler.ShowError(GetType(EMExEinMain), "Fehler beim EKZ-Report " & ex.Message, ex)
         End Try
     End Sub
 
@@ -333,7 +335,7 @@ Partial Public Class EMExEinMain
 
     Private Sub OnTimer(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If m_lastKeytime.HasValue Then
-            If (Now - m_lastKeytime.Value).Milliseconds >= 100 Then
+            If (Now - m_lastKeytime.Value).TotalMilliseconds >= 100 Then
                 ' The timestamp is cleared before searching, so each typing pause triggers at most
                 ' one search.
                 m_lastKeytime = Nothing
@@ -347,6 +349,7 @@ Partial Public Class EMExEinMain
     Private Sub picFilter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles picFilter.Click
         If TextboxEintrag(txtFilter.Text, "Suchfeld") = True Then
             LoadDaten()
+            FillList(txtFilter.Text)
         End If
     End Sub
 

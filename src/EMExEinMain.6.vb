@@ -196,7 +196,7 @@ Partial Public Class EMExEinMain
             f.ShowDialog()
 
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(EMExEinMain), "Fehler beim Laden der Verantwortlichen " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 

@@ -81,7 +81,7 @@ Partial Public Class EMExEinMain
                     For Each column As DataColumn In m_dt.Columns
 
                         If column.DataType.FullName = GetType(String).FullName Then 'string spalten
-                            strFilter = strFilter & column.ColumnName & " Like '*" & Filter & "*' OR "
+                            strFilter = strFilter & column.ColumnName & " Like '*" & System.Text.RegularExpressions.Regex.Replace(Filter.Replace("'", "''"), "[\[\]]", "[$0]") & "*' OR "
                         ElseIf column.DataType.FullName = GetType(DateTime).FullName Then
                         ElseIf IsNumeric(Filter) Then '8Zahlen
                             ' A comma becomes a dot because DataView expressions read numbers with
@@ -429,8 +429,8 @@ Partial Public Class EMExEinMain
             newrow.Item("behbruttovol") = volsumme
             ' The mean storey height is total volume divided by total gross area, and room height
             ' is taken as 90% of that. For a volume of 3000 and an area of 1000, this gives 3.0
-            ' and 2.7.
-            newrow.Item("lichteBruttoFlaeche") = volsumme / bruttosumme
+            ' and 2.7; without gross area both are 0.
+            newrow.Item("lichteBruttoFlaeche") = If(bruttosumme = 0, 0, volsumme / bruttosumme)
             newrow.Item("lichteRaumhoehe") = newrow.Item("lichteBruttoFlaeche") * 0.9
             dt.Rows.Add(newrow)
             dgBezugsgroessen.DataSource = dt
@@ -462,7 +462,9 @@ Partial Public Class EMExEinMain
 
                 Dim row As DataGridViewRow = dgBezugsgroessen.Rows(e.RowIndex)
 
-                If dgBezugsgroessen.Columns(e.ColumnIndex).Name = "colDelete" Then
+                ' Acknowledged reference sizes, and users without write right, offer no delete
+                ' (the icon is blank then, see CellFormatting).
+                If dgBezugsgroessen.Columns(e.ColumnIndex).Name = "colDelete" AndAlso cmdBezugQuittieren.Enabled Then
                     If MsgBox("Wollen Sie die Bezugsgröße wirklich löschen?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                         Dim strSQL As String = "delete from T_EM_ENERGIE_EXTERNE_EINGABE_BEZUGSGROESSEN where autoid=" & row.Cells("colAutoid").Value
 
@@ -474,7 +476,7 @@ Partial Public Class EMExEinMain
                 End If
             End If
         Catch ex As Exception
-
+            TORTERIO.LogHandler.ShowError(GetType(EMExEinMain), "Fehler beim Löschen der Bezugsgröße " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 

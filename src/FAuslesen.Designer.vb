@@ -253,6 +253,7 @@ Partial Class FAuslesen
         Me.dgAbgeschlossen.AllowUserToDeleteRows = False
         Me.dgAbgeschlossen.AllowUserToResizeRows = False
         DataGridViewCellStyle7.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgAbgeschlossen.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle7
         Me.dgAbgeschlossen.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -265,6 +266,7 @@ Partial Class FAuslesen
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgAbgeschlossen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.dgAbgeschlossen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle9.BackColor = System.Drawing.SystemColors.Window
@@ -273,6 +275,7 @@ Partial Class FAuslesen
         DataGridViewCellStyle9.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle9.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle9.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgAbgeschlossen.DefaultCellStyle = DataGridViewCellStyle9
         Me.dgAbgeschlossen.EnableHeadersVisualStyles = False
         Me.dgAbgeschlossen.Location = New System.Drawing.Point(0, 28)
         Me.dgAbgeschlossen.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -285,6 +288,7 @@ Partial Class FAuslesen
         DataGridViewCellStyle10.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle10.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle10.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgAbgeschlossen.RowHeadersDefaultCellStyle = DataGridViewCellStyle10
         Me.dgAbgeschlossen.RowHeadersWidth = 25
         Me.dgAbgeschlossen.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgAbgeschlossen.ShowEditingIcon = False
@@ -639,6 +643,7 @@ Partial Class FAuslesen
         Me.dgBezugsgroessen.AllowUserToDeleteRows = False
         Me.dgBezugsgroessen.AllowUserToResizeRows = False
         DataGridViewCellStyle11.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgBezugsgroessen.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle11
         Me.dgBezugsgroessen.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -651,6 +656,7 @@ Partial Class FAuslesen
         DataGridViewCellStyle12.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle12.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle12.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgBezugsgroessen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle12
         Me.dgBezugsgroessen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle13.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle13.BackColor = System.Drawing.SystemColors.Window
@@ -659,6 +665,7 @@ Partial Class FAuslesen
         DataGridViewCellStyle13.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle13.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle13.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgBezugsgroessen.DefaultCellStyle = DataGridViewCellStyle13
         Me.dgBezugsgroessen.EnableHeadersVisualStyles = False
         Me.dgBezugsgroessen.Location = New System.Drawing.Point(6, 227)
         Me.dgBezugsgroessen.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -671,6 +678,7 @@ Partial Class FAuslesen
         DataGridViewCellStyle14.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle14.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle14.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgBezugsgroessen.RowHeadersDefaultCellStyle = DataGridViewCellStyle14
         Me.dgBezugsgroessen.RowHeadersWidth = 25
         Me.dgBezugsgroessen.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgBezugsgroessen.ShowEditingIcon = False
@@ -978,6 +986,7 @@ Partial Class FAuslesen
         Me.dgZaehler.AllowUserToDeleteRows = False
         Me.dgZaehler.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgZaehler.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgZaehler.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -990,6 +999,7 @@ Partial Class FAuslesen
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgZaehler.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgZaehler.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
@@ -998,6 +1008,7 @@ Partial Class FAuslesen
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgZaehler.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgZaehler.EnableHeadersVisualStyles = False
         Me.dgZaehler.Location = New System.Drawing.Point(0, 0)
         Me.dgZaehler.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -1010,6 +1021,7 @@ Partial Class FAuslesen
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgZaehler.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgZaehler.RowHeadersWidth = 25
         Me.dgZaehler.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgZaehler.ShowEditingIcon = False

@@ -357,7 +357,7 @@ Public Class FAuslesen
                     ' because DataView expressions need a dot as the decimal separator.
                     For Each colProp As DataColumn In m_dt.Columns
                         If colProp.DataType.FullName = GetType(String).FullName Then
-                            filterStr &= colProp.ColumnName & " Like '*" & Filter & "*' OR "
+                            filterStr &= colProp.ColumnName & " Like '*" & System.Text.RegularExpressions.Regex.Replace(Filter.Replace("'", "''"), "[\[\]]", "[$0]") & "*' OR "
                         ElseIf colProp.DataType.FullName <> GetType(DateTime).FullName Then
                             If IsNumeric(Filter) Then
                                 filterStr &= colProp.ColumnName & " =" & Filter.Replace(",", ".") & " OR "
@@ -455,11 +455,10 @@ Public Class FAuslesen
 
     Private Sub FindKnotenRekursion(ByVal trv As TreeNodeCollection, ByVal EBBName As String)
         Try
-            ' Matching is by display text, and the search continues after a hit. If several nodes
-            ' share the name, each is selected in turn and the last one in tree order stays
-            ' selected.
+            ' Matching is by display text and by the building ID in m_EBBID, so a type or another
+            ' building of the same name is never selected.
             For Each node As TreeNode In trv
-                If node.Text = EBBName Then
+                If node.Text = EBBName AndAlso TypeOf node Is EbbNode AndAlso CType(node, EbbNode).ID = m_EBBID Then
 
                     node.Expand()
                     trvPool.SelectedNode = node
@@ -548,6 +547,8 @@ Public Class FAuslesen
                     tbErsteVerantwortlicher.Text = dr("verantwortlich1").ToString
                     tbErsterTel.Text = dr("dwv1").ToString
                 Else
+                    tbErsteVerantwortlicher.Text = ""
+                    tbErsterTel.Text = ""
                     'Neue Berechnung: Telefonnummer und Email kommen aus der Personentabelle 
                     strsql = "select ident,erw.HauptNrBez as hauptnummer,klappe from t_fms_person left join T_telvz_vwMitarbeiterErw erw on  erw.Id = T_FMS_Person.PNR where t_fms_person.pnr='" & dr("pnr1").ToString.Replace("'", "''") & "'"
 
@@ -596,7 +597,8 @@ Public Class FAuslesen
                     tbZweiterVerantwortlicher.Text = dr("verantwortlich2").ToString
                     tbZweiterTel.Text = dr("dwv2").ToString
                 Else
-
+                    tbZweiterVerantwortlicher.Text = ""
+                    tbZweiterTel.Text = ""
 
                     strsql = "select ident,erw.HauptNrBez as  hauptnummer,klappe from t_fms_person left join T_telvz_vwMitarbeiterErw erw on  erw.Id = T_FMS_Person.PNR where t_fms_person.pnr='" & dr("pnr2").ToString.Replace("'", "''") & "'"
                     Dim dtAdresse As DataTable = m_ds.RunQuery(strsql)
@@ -708,9 +710,8 @@ Public Class FAuslesen
             dr2.Item("flaechebrutto") = fllSumBrutto
             dr2.Item("behbruttovol") = BSberechnung
             ' This is the average storey height, volume divided by gross area: 3000 / 1000 = 3.0,
-            ' and 3.0 * 0.9 = 2.7 for the clear room height. Double division does not throw here.
-            ' With a gross sum of 0 the quotient is NaN or Infinity.
-            dr2.Item("lichteBruttoFlaeche") = BSberechnung / fllSumBrutto
+            ' and 3.0 * 0.9 = 2.7 for the clear room height. With a gross sum of 0 both are 0.
+            dr2.Item("lichteBruttoFlaeche") = If(fllSumBrutto = 0, 0, BSberechnung / fllSumBrutto)
             dr2.Item("lichteRaumhoehe") = dr2.Item("lichteBruttoFlaeche") * 0.9
 
             dt.Rows.Add(dr2)
@@ -762,7 +763,7 @@ Public Class FAuslesen
             End If
         End If
         If dgBezugsgroessen.Rows(e.RowIndex).Cells("colBenennung").Value = "SUMME:" Then
-            dgBezugsgroessen.Rows(e.RowIndex).DefaultCellStyle.Font = New Font("Arial", 9, FontStyle.Bold)
+            If dgBezugsgroessen.Rows(e.RowIndex).DefaultCellStyle.Font Is Nothing Then dgBezugsgroessen.Rows(e.RowIndex).DefaultCellStyle.Font = New Font("Arial", 9, FontStyle.Bold)
 
             If dgBezugsgroessen.Columns(e.ColumnIndex).Name = "colDelete" Then
                 e.Value = My.Resources.blank_gif
@@ -952,6 +953,7 @@ Public Class FAuslesen
     Private Sub picFilter_Click(sender As Object, e As EventArgs) Handles picFilter.Click
         If TextboxEintrag(txtFilter.Text, "Suchfeld") Then
             LoadDGZaehlerAbgeschlossen(m_EbbTypID)
+            FillList(txtFilter.Text)
         End If
     End Sub
 

@@ -349,6 +349,7 @@ Partial Class FBezug
         Me.dgBezugsgroessen.AllowUserToDeleteRows = False
         Me.dgBezugsgroessen.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgBezugsgroessen.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgBezugsgroessen.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -361,6 +362,7 @@ Partial Class FBezug
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgBezugsgroessen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgBezugsgroessen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
@@ -369,6 +371,7 @@ Partial Class FBezug
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgBezugsgroessen.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgBezugsgroessen.EnableHeadersVisualStyles = False
         Me.dgBezugsgroessen.Location = New System.Drawing.Point(12, 180)
         Me.dgBezugsgroessen.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -381,6 +384,7 @@ Partial Class FBezug
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgBezugsgroessen.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgBezugsgroessen.RowHeadersWidth = 25
         Me.dgBezugsgroessen.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgBezugsgroessen.ShowEditingIcon = False

@@ -53,6 +53,7 @@ Partial Class FDokumenteVerschiebenEBB
         Me.dgEbb.AllowUserToDeleteRows = False
         Me.dgEbb.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgEbb.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgEbb.BackgroundColor = System.Drawing.Color.White
         Me.dgEbb.BorderStyle = System.Windows.Forms.BorderStyle.None
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -62,6 +63,7 @@ Partial Class FDokumenteVerschiebenEBB
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEbb.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgEbb.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgEbb.ContextMenuStrip = Me.cms
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -71,6 +73,7 @@ Partial Class FDokumenteVerschiebenEBB
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgEbb.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgEbb.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgEbb.EnableHeadersVisualStyles = False
         Me.dgEbb.Location = New System.Drawing.Point(0, 0)
@@ -84,6 +87,7 @@ Partial Class FDokumenteVerschiebenEBB
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEbb.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgEbb.RowHeadersWidth = 25
         Me.dgEbb.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgEbb.ShowEditingIcon = False

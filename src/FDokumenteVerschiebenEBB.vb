@@ -173,7 +173,8 @@ Public Class FDokumenteVerschiebenEBB
     End Sub
 
     Private Sub chkFilter_CheckedChanged(sender As Object, e As EventArgs) Handles chkFilter.CheckedChanged
-        ' This assumes LoadFform has bound a DataTable.
+        ' Without a table bound by LoadFform there is nothing to filter.
+        If dgEbb.DataSource Is Nothing Then Exit Sub
         Dim objdv As DataView = CType(dgEbb.DataSource, DataTable).DefaultView
         If chkFilter.Checked Then
             ' The filter shows ebbs with several properties, or rows whose new ID differs. Rows
@@ -212,14 +213,15 @@ Public Class FDokumenteVerschiebenEBB
         Try
             If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
                 If dgEbb.Columns(e.ColumnIndex).Name = "colAuswahl" Then
-                    Dim folderBrowser As New FolderBrowserDialog()
+                    Using folderBrowser As New FolderBrowserDialog()
 
-                    ' Den Dialog anzeigen und prüfen, ob der Benutzer auf "OK" klickt
-                    If folderBrowser.ShowDialog() = DialogResult.OK Then
-                        ' The cell is bound to NachPfad, so the picked folder becomes the target
-                        ' read when moving.
-                        dgEbb.Rows(e.RowIndex).Cells("colnachPfad").Value = folderBrowser.SelectedPath
-                    End If
+                        ' Den Dialog anzeigen und prüfen, ob der Benutzer auf "OK" klickt
+                        If folderBrowser.ShowDialog() = DialogResult.OK Then
+                            ' The cell is bound to NachPfad, so the picked folder becomes the target
+                            ' read when moving.
+                            dgEbb.Rows(e.RowIndex).Cells("colnachPfad").Value = folderBrowser.SelectedPath
+                        End If
+                    End Using
                 End If
 
             End If

@@ -139,6 +139,7 @@ Partial Class FEingabe
         Me.dgEingabe.AllowUserToDeleteRows = False
         Me.dgEingabe.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgEingabe.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgEingabe.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -151,6 +152,7 @@ Partial Class FEingabe
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEingabe.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgEingabe.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgEingabe, 5)
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -160,6 +162,7 @@ Partial Class FEingabe
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgEingabe.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgEingabe.EnableHeadersVisualStyles = False
         Me.dgEingabe.Location = New System.Drawing.Point(6, 181)
         Me.dgEingabe.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -172,6 +175,7 @@ Partial Class FEingabe
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEingabe.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgEingabe.RowHeadersWidth = 25
         Me.dgEingabe.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgEingabe.ShowEditingIcon = False

@@ -143,7 +143,7 @@ Public Class FLiegInfo
                 Me.cmdSave.Enabled = False
             End If
         Catch ex As Exception
-
+            TORTERIO.LogHandler.ShowError(GetType(FLiegInfo), "Fehler beim Speichern der Daten " & vbNewLine & ex.Message, ex)
         End Try
 
     End Sub

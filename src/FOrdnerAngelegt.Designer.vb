@@ -43,6 +43,7 @@ Partial Class FOrdnerAngelegt
         Me.dgEingabe.AllowUserToDeleteRows = False
         Me.dgEingabe.AllowUserToResizeRows = False
         DataGridViewCellStyle5.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgEingabe.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle5
         Me.dgEingabe.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -55,6 +56,7 @@ Partial Class FOrdnerAngelegt
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEingabe.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle6
         Me.dgEingabe.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgEingabe.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colObjekttyp, Me.colLiegID, Me.colWirtschaftskoerper})
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -64,6 +66,7 @@ Partial Class FOrdnerAngelegt
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgEingabe.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgEingabe.EnableHeadersVisualStyles = False
         Me.dgEingabe.Location = New System.Drawing.Point(15, 37)
         Me.dgEingabe.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -75,6 +78,7 @@ Partial Class FOrdnerAngelegt
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEingabe.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgEingabe.RowHeadersWidth = 25
         Me.dgEingabe.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgEingabe.ShowEditingIcon = False

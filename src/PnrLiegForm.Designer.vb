@@ -48,6 +48,7 @@ Partial Class PnrLiegForm
         Me.dgEingabe.AllowUserToDeleteRows = False
         Me.dgEingabe.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgEingabe.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgEingabe.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -60,6 +61,7 @@ Partial Class PnrLiegForm
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEingabe.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgEingabe.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgEingabe.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colLiegID, Me.colWirtschaftskoerper, Me.colPNR1, Me.colIxuser1, Me.colIdent1, Me.colPNR2, Me.colIxuser2, Me.colIdent2})
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -69,6 +71,7 @@ Partial Class PnrLiegForm
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgEingabe.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgEingabe.EnableHeadersVisualStyles = False
         Me.dgEingabe.Location = New System.Drawing.Point(15, 37)
         Me.dgEingabe.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -80,6 +83,7 @@ Partial Class PnrLiegForm
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEingabe.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgEingabe.RowHeadersWidth = 25
         Me.dgEingabe.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgEingabe.ShowEditingIcon = False

@@ -540,6 +540,12 @@ Public Class MainPanelTests
         Assert.Equal(1, BezugRows(ds, 1, LastYear))
         Assert.Equal({"Zubau", "SUMME:"}, Column(dgBez, "colBenennung"))
         Assert.Equal("380,00", CStr(dgBez.Rows(1).Cells("colBehNetto").FormattedValue))
+        ' The year before's are acknowledged: no delete.
+        Find(Of NumericUpDown)(panel, "tbJahr").Value = LastYear - 1
+        Answer(DialogResult.Yes)
+        ClickCell(dgBez, "colDelete", 0)
+        Assert.Equal(2, BezugRows(ds, 1, LastYear - 1))
+        Assert.Equal(2, Messages.Count)
         panel.ParentForm.Close()
     End Sub
 
