@@ -183,7 +183,7 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     End Sub
 
-    Private Sub tbGeschossflaeche_TextChanged(sender As Object, e As EventArgs) Handles tbGeschosshoehe.TextChanged
+    Private Sub tbGeschosshoehe_TextChanged(sender As Object, e As EventArgs) Handles tbGeschosshoehe.TextChanged
 
     End Sub
 #End Region

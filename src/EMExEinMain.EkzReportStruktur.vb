@@ -106,7 +106,7 @@ Partial Public Class EMExEinMain
             Return dt
         End Try
     End Function
-    Private Sub dgReport_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgReportEKZ.CellFormatting
+    Private Sub dgReportEKZ_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgReportEKZ.CellFormatting
         Try
             '2stellig format
 
@@ -141,7 +141,7 @@ Partial Public Class EMExEinMain
             MsgBox("Fehler beim Formatieren der Tabelle" & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
-    Private Sub dgReport_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgReportEKZ.Resize
+    Private Sub dgReportEKZ_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgReportEKZ.Resize
         Try
             DGBreiteResize(Me.dgReportEKZ, Me.dgReportEKZ.Width)
         Catch ex As Exception

@@ -327,7 +327,7 @@ Partial Public Class EMExEinMain
 #End Region
 
 #Region "Suchfunktion im Filterfeld"
-    Private Sub tbSearch_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFilter.KeyDown
+    Private Sub txtFilter_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFilter.KeyDown
         Me.txtFilter.ForeColor = Color.Black
         ' The timestamp marks a pending search for OnTimer.
         m_lastKeytime = Now() 'Zeitspeichern

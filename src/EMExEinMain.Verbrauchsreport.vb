@@ -252,7 +252,7 @@ Partial Public Class EMExEinMain
         Return Long.Parse(text, NumberStyles.Integer, CultureInfo.InvariantCulture).ToString(CultureInfo.InvariantCulture)
     End Function
 
-    Private Sub dgReport_Resize_1(sender As Object, e As EventArgs) Handles dgReport.Resize
+    Private Sub dgReport_Resize(sender As Object, e As EventArgs) Handles dgReport.Resize
         Try
 
             DGBreiteResize(Me.dgReport, Me.dgReport.Width)

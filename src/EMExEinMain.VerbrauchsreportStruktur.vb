@@ -83,7 +83,7 @@ Partial Public Class EMExEinMain
         End Try
     End Sub
 
-    Private Sub dgReportverbracuch_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgReport.CellFormatting
+    Private Sub dgReport_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgReport.CellFormatting
         Try
             ' DBNull cannot be converted to Double, so only non-null values are reformatted.
             If Not IsDBNull(e.Value) Then

@@ -51,7 +51,7 @@ Partial Public Class EMExEinMain
 
     Private components As System.ComponentModel.IContainer
 
-    Private Sub FLMain_DockChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub EMExEinMain_DockChanged(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
     Public Sub New()
@@ -73,7 +73,7 @@ Partial Public Class EMExEinMain
         AddHandler SessionService.SessionValueChanged, AddressOf Me.OnSessionValueChanged
     End Sub
 
-    Private Sub FLMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub EMExEinMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         'Steuerelemente initialisieren
         InitializeControlState()
         'Datenquelle setzen für später

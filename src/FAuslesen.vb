@@ -929,7 +929,7 @@ Public Class FAuslesen
     Dim m_lastKeytime As DateTime? = Nothing
     Private WithEvents m_timer As New Timer With {.Interval = 250, .Enabled = True}
 
-    Private Sub tbSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFilter.KeyDown
+    Private Sub txtFilter_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFilter.KeyDown
         txtFilter.ForeColor = System.Drawing.Color.Black
         m_lastKeytime = Now
     End Sub

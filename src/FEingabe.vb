@@ -481,7 +481,7 @@ Public Class FEingabe
         cmdAbschliessen.Enabled = True
     End Sub
 
-    Private Sub tbAnmerkung_TextChanged(sender As Object, e As EventArgs) Handles tbBemerkung.TextChanged
+    Private Sub tbBemerkung_TextChanged(sender As Object, e As EventArgs) Handles tbBemerkung.TextChanged
         cmdSave.Enabled = True
         cmdAbschliessen.Enabled = True
     End Sub
