@@ -52,11 +52,11 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
         End If
 
-        Dim EnergietraegerID As Object = dgBezugsgroessen.Rows(e.RowIndex).Cells("colBenennung").Value
+        Dim Benennung As Object = dgBezugsgroessen.Rows(e.RowIndex).Cells("colBenennung").Value
 
         ' The sum row is recognised only by the label "SUMME:" in colBenennung. It gets a bold
         ' font and no delete icon, so that label must stay unique to the sum row.
-        If EnergietraegerID = "SUMME:" Then
+        If Benennung = "SUMME:" Then
             If dgBezugsgroessen.Rows(e.RowIndex).DefaultCellStyle.Font Is Nothing Then dgBezugsgroessen.Rows(e.RowIndex).DefaultCellStyle.Font = New Drawing.Font("Arial", 9, FontStyle.Bold)
 
             If dgBezugsgroessen.Columns(e.ColumnIndex).Name = "colDelete" Then
@@ -242,18 +242,18 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
             ' Stays True only if every meter row has abgeschlossen = True. DBNull counts as not
             ' closed.
-            Dim count_aktiv As Boolean = True
+            Dim alleAbgeschlossen As Boolean = True
 
             For Each item As DataRow In DT.Rows
                 'Prüfen, ob alle Elemente abgeschlossen
                 If IsDBNull(item("abgeschlossen")) OrElse item("abgeschlossen") = False Then
-                    count_aktiv = False
+                    alleAbgeschlossen = False
                 End If
             Next
 
             ' Red if any meter is still open or if there are no meters at all. Green needs at
             ' least one row, all of them closed.
-            If (Not count_aktiv) Or (DT.Rows.Count = 0) Then
+            If (Not alleAbgeschlossen) Or (DT.Rows.Count = 0) Then
                 panelAbgeschlossenZ.BackColor = Drawing.Color.Red
             Else
                 panelAbgeschlossenZ.BackColor = Drawing.Color.Green

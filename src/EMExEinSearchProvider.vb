@@ -70,22 +70,22 @@ Public Class EMExEinSearchProvider
                 Dim GetDBPram As Global.System.Func(Of String, Object, System.Data.Common.DbParameter) = (Function(name As String, value As Object) m_ds.GetNewParameter(name, value))
                 Dim sqlWhere = Me.GetSQLWhere(Parameter, True, GetDBPram)
                 strSQLWhere = sqlWhere.Item1
-                Dim user As String = ""
                 Dim pnr As String = ""
+                Dim userID As String = ""
                 Dim allProjects As Boolean = False
-                ' At group level 100 or below, user and pnr stay empty and no per-site check runs.
+                ' At group level 100 or below, pnr and userID stay empty and no per-site check runs.
                 ' Above 100, a supplier level below 9999 passes the current user to the query. A
                 ' supplier level of 9999 or more loads all rows and checks each site below.
                 If metaSecurityPolicy.GroupLevel > 100 Then
                     If metaSecurityDataProvider.GroupLevel < 9999 Then
-                        user = DRARALIOSecurityProvider.CurrentUser.PNR
-                        pnr = DRARALIOSecurityProvider.CurrentUser.ID
+                        pnr = DRARALIOSecurityProvider.CurrentUser.PNR
+                        userID = DRARALIOSecurityProvider.CurrentUser.ID
                     Else
                         allProjects = True
                     End If
                 End If
 
-                Dim dt As DataTable = Dblayer.GetSearchProviderData(Me.m_ds, user, pnr, strSQLWhere, sqlWhere.Item2)
+                Dim dt As DataTable = Dblayer.GetSearchProviderData(Me.m_ds, pnr, userID, strSQLWhere, sqlWhere.Item2)
                 If dt IsNot Nothing Then
 
 

@@ -684,20 +684,20 @@ Public Class FAuslesen
                 cmbStatus.Text = ""
             End If
 
-            Dim strumme As Double = 0
-            Dim fllSumBrutto As Double = 0
-            Dim BSberechnung As Double = 0
+            Dim nettsumme As Double = 0
+            Dim bruttosumme As Double = 0
+            Dim volsumme As Double = 0
 
             ' IsNumeric skips DBNull and text, so such cells add nothing to the sums.
             For Each dr As DataRow In dt.Rows
                 If IsNumeric(dr.Item("flaechebrutto")) Then
-                    fllSumBrutto += dr.Item("flaechebrutto")
+                    bruttosumme += dr.Item("flaechebrutto")
                 End If
                 If IsNumeric(dr.Item("flaechenetto")) Then
-                    strumme += dr.Item("flaechenetto")
+                    nettsumme += dr.Item("flaechenetto")
                 End If
                 If IsNumeric(dr.Item("behBruttoVol")) Then
-                    BSberechnung += dr.Item("behBruttoVol")
+                    volsumme += dr.Item("behBruttoVol")
                 End If
 
             Next
@@ -706,12 +706,12 @@ Public Class FAuslesen
             ' recognises it only by the text "SUMME:" in colBenennung.
             Dim dr2 As DataRow = dt.NewRow
             dr2.Item("benennung") = "SUMME:"
-            dr2.Item("flaecheNetto") = strumme
-            dr2.Item("flaechebrutto") = fllSumBrutto
-            dr2.Item("behbruttovol") = BSberechnung
+            dr2.Item("flaecheNetto") = nettsumme
+            dr2.Item("flaechebrutto") = bruttosumme
+            dr2.Item("behbruttovol") = volsumme
             ' This is the average storey height, volume divided by gross area: 3000 / 1000 = 3.0,
             ' and 3.0 * 0.9 = 2.7 for the clear room height. With a gross sum of 0 both are 0.
-            dr2.Item("lichteBruttoFlaeche") = If(fllSumBrutto = 0, 0, BSberechnung / fllSumBrutto)
+            dr2.Item("lichteBruttoFlaeche") = If(bruttosumme = 0, 0, volsumme / bruttosumme)
             dr2.Item("lichteRaumhoehe") = dr2.Item("lichteBruttoFlaeche") * 0.9
 
             dt.Rows.Add(dr2)

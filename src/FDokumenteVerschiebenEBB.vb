@@ -56,10 +56,10 @@ Public Class FDokumenteVerschiebenEBB
                 ' rkv_id is split on "-" and the new ID needs at least four parts with a numeric
                 ' second part. Example: "12-345-A-B" gives property "12" and ebb_id 345. A shorter
                 ' or non-numeric ID gets no new ID, and the row stays listed as it is.
-                Dim aaa = objdr("rkv_id").ToString.Split("-"c)
-                If aaa.Length < 4 OrElse Not IsNumeric(aaa(1)) Then Continue For
-                Dim lieg_id = aaa(0)
-                Dim ebb_id As Integer = CInt(aaa(1))
+                Dim rkvIdTeile = objdr("rkv_id").ToString.Split("-"c)
+                If rkvIdTeile.Length < 4 OrElse Not IsNumeric(rkvIdTeile(1)) Then Continue For
+                Dim lieg_id = rkvIdTeile(0)
+                Dim ebb_id As Integer = CInt(rkvIdTeile(1))
                 Dim strqry = "select distinct liegid as lieg_id  from t_em_ebb where ebb_id=" & ebb_id & " "
                 Dim dtMehrfach = m_ds.RunQuery(strqry)
 
@@ -73,7 +73,7 @@ Public Class FDokumenteVerschiebenEBB
                         ' target folder. Example: "12-345-A-B" with property 7 becomes "7-345-A-B"
                         ' and moves under property 7's folder.
                         If objrowMehrfach("lieg_id").ToString <> lieg_id Then
-                            objdr("RKVIDNeu") = objrowMehrfach("lieg_id") & "-" & aaa(1) & "-" & aaa(2) & "-" & aaa(3)
+                            objdr("RKVIDNeu") = objrowMehrfach("lieg_id") & "-" & rkvIdTeile(1) & "-" & rkvIdTeile(2) & "-" & rkvIdTeile(3)
                             Dim objpath As String = m_pluginManager.QueryInformation(objrowMehrfach("lieg_id"), "FMS Baum", "objman")
                             ' A Nothing path leaves NachPfad empty, so the row is reported rather
                             ' than moved.
@@ -82,7 +82,7 @@ Public Class FDokumenteVerschiebenEBB
                             End If
 
                         Else
-                            objdr("RKVIDNeu") = objrowMehrfach("lieg_id") & "-" & aaa(1) & "-" & aaa(2) & "-" & aaa(3)
+                            objdr("RKVIDNeu") = objrowMehrfach("lieg_id") & "-" & rkvIdTeile(1) & "-" & rkvIdTeile(2) & "-" & rkvIdTeile(3)
                         End If
                     Next
                 Else
