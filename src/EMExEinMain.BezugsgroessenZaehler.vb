@@ -92,10 +92,10 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
                     tbLichteRaumhoehe.Text = ""
                     tbNetto.Text = ""
 
-                    MsgBox("Hinzufügen erfolgreich", 64)
+                    MsgBox("Hinzufügen erfolgreich", MsgBoxStyle.Information)
                 End If
             Else
-                MsgBox("Felder müssen ausgefüllt werden.", 64)
+                MsgBox("Felder müssen ausgefüllt werden.", MsgBoxStyle.Information)
             End If
         Catch ex As Exception
             LogHandler.LogError(GetType(FBezug), "Fehler beim Hinzufügen eines Datensatzes", ex)
@@ -127,7 +127,7 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
             ' is disabled, so the refreshed grid already shows confirmed rows without a delete
             ' icon.
             If Dblayer.SetBezugsgroessenQuittieren(m_datasource, tbJahr.Value.ToString, m_EbbID, 1) Then
-                MsgBox("Quittieren erfolgreich.", 64)
+                MsgBox("Quittieren erfolgreich.", MsgBoxStyle.Information)
                 cmdAdd.Enabled = False
                 cmdCopy.Enabled = False
                 cmdBezugQuittieren.Enabled = False
@@ -147,13 +147,11 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
     ''' <remarks></remarks>
     Private Sub cmdCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCopy.Click
         Try
-            ' 36 is question icon plus Yes/No buttons, and 64 used elsewhere is the information
-            ' icon.
-            If MsgBox("Wollen Sie die Bezugsgrößen vom Vorjahr übernehmen?", 36) = MsgBoxResult.Yes Then
+            If MsgBox("Wollen Sie die Bezugsgrößen vom Vorjahr übernehmen?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                 ' The source year is always the selected year minus one. A failed copy does not
                 ' reload the grid.
                 If Dblayer.CopyBezugsgroessen(m_datasource, m_EbbID, CStr(tbJahr.Value - 1), CStr(tbJahr.Value), m_UID) Then
-                    MsgBox("Kopieren der Daten erfolgreich", 64)
+                    MsgBox("Kopieren der Daten erfolgreich", MsgBoxStyle.Information)
                     LoadDatenBezug(m_EbbID)
                 End If
             End If
@@ -303,7 +301,7 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
                         ' plug-in manager returns for the Liegenschaft.
                         Dim ah_path As String = IO.Path.Combine(CStr(m_PluginManager.QueryInformation(m_LiegID, "FMS Baum", "objman")), "ENERGIEMANAGEMENT")
 
-                        Dim dlgDocMan As TORTERIO.BLL.DRARALIO.FDoc = New TORTERIO.BLL.DRARALIO.FDoc(m_datasource, m_PluginManager, 1745, 10, zaeh_id, allowWrite.AllowWrite Or allowWriteTool.AllowWrite, ah_path)
+                        Dim dlgDocMan As TORTERIO.BLL.DRARALIO.FDoc = New TORTERIO.BLL.DRARALIO.FDoc(m_datasource, m_PluginManager, Dblayer.DOC_CAT, Dblayer.DOC_WID_ITEM, zaeh_id, allowWrite.AllowWrite Or allowWriteTool.AllowWrite, ah_path)
                         ' Each setting falls back to the given default when the property is not
                         ' set.
                         dlgDocMan.DocServerPath = PropertyService.Get("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente")
@@ -332,7 +330,7 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
                         ' document column are current again.
                         LoadDatenZaehler(m_EbbID)
                     Else
-                        MsgBox("Dem EBB wurde keine Liegenschaft zugeordnet --> kein Upload möglich.", 64)
+                        MsgBox("Dem EBB wurde keine Liegenschaft zugeordnet --> kein Upload möglich.", MsgBoxStyle.Information)
                     End If
 
                 Case "colEdit"

@@ -219,7 +219,7 @@ Partial Public Class EMExEinMain
 
             ' The document key joins the EBB ID and the selected year, e.g. "E01" and 2021 give
             ' "E01-2021". Changing tbJahr therefore shows a different document set.
-            Dim f As New BLL.DRARALIO.FDoc(m_datasource, m_PluginManager, 1745, 20, m_EbbID & "-" & tbJahr.Value.ToString, True)
+            Dim f As New BLL.DRARALIO.FDoc(m_datasource, m_PluginManager, Dblayer.DOC_CAT, Dblayer.DOC_WID_Bezugsgroessen, m_EbbID & "-" & tbJahr.Value.ToString, True)
 
             ' Each setting is read from the property store, with the value given here passed as
             ' its fallback.

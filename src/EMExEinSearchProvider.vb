@@ -129,7 +129,7 @@ Public Class EMExEinSearchProvider
             End If
         Catch ex As Exception
             ' The error is shown to the user here, and the method then returns Nothing.
-            MsgBox("Fehler beim Suchen nach Externen Eingaben." & Chr(13) & Chr(10) & ex.Message, MsgBoxStyle.Critical, "Fehler...")
+            MsgBox("Fehler beim Suchen nach Externen Eingaben." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "Fehler...")
         End Try
         Return Nothing
     End Function

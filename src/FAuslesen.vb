@@ -868,7 +868,7 @@ Public Class FAuslesen
 
                     ' Write access is granted if either the project-dependent policy or the
                     ' general policy allows it.
-                    Dim frm As New TORTERIO.BLL.DRARALIO.FDoc(m_ds, m_PluginManager, 1745, 10, ZaehlerID, local_secpolicy.AllowWrite Or secpolicy.AllowWrite)
+                    Dim frm As New TORTERIO.BLL.DRARALIO.FDoc(m_ds, m_PluginManager, Dblayer.DOC_CAT, Dblayer.DOC_WID_ITEM, ZaehlerID, local_secpolicy.AllowWrite Or secpolicy.AllowWrite)
                     ' These values are read from PropertyService, and the second argument is the
                     ' fallback when a key is not set. The timeout fallback is 2 * 60 = 120.
                     frm.DocServerPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente")
