@@ -342,9 +342,7 @@ Public Class Dblayer
             sql &= " where convert(nvarchar,zaehler_id) =@zaehlerid and ebb_id= @ebbid" & vbCrLf
             Dim para() As DbParameter = {ds.GetNewParameter("@zaehlerid", ZaehlerID),
                                          ds.GetNewParameter("@ebbid", EBBID)}
-            Dim dt As DataTable = ds.RunQuery(sql, para)
-
-            Return dt
+            Return ds.RunQuery(sql, para)
         Catch ex As Exception
             MsgBox("Fehler beim Auslesen der Daten." & ex.Message, MsgBoxStyle.Information)
             Return Nothing
@@ -369,9 +367,7 @@ Public Class Dblayer
             End If
             Dim para() As DbParameter = {ds.GetNewParameter("@ebbid", EBBID),
                                          ds.GetNewParameter("@jahr", Jahr)}
-            Dim dt As DataTable = ds.RunQuery(sql, para)
-
-            Return dt
+            Return ds.RunQuery(sql, para)
         Catch ex As Exception
             MsgBox("Fehler beim Auslesen der Daten." & ex.Message, MsgBoxStyle.Information)
             Return Nothing
@@ -392,7 +388,7 @@ Public Class Dblayer
                     iu.AddDataParameter("lichteRaumhoehe", dr("lichteRaumhoehe").ToString)
                     iu.AddDataParameter("lichteBruttoFlaeche", dr("lichteBruttoFlaeche").ToString)
                     iu.AddDataParameter("behBruttoVol", dr("behBruttoVol").ToString)
-                    iu.AddDataParameter("jahr", ToJahr.ToString)
+                    iu.AddDataParameter("jahr", ToJahr)
                     iu.AddDataParameter("crdat", Now)
                     iu.AddDataParameter("cruid", UID)
                     iu.PerformInsert()

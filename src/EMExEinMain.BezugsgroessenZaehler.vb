@@ -76,9 +76,9 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
             ' The volume is computed before the required-field check, so tbBruttovol is not one of
             ' the required fields. Abk may also stay empty.
             BerechnenDerWerte()
-            If tbBenennung.Text.ToString <> String.Empty AndAlso tbBrutto.Text.ToString <> String.Empty AndAlso tbNetto.Text.ToString <> String.Empty AndAlso tbLichteRaumhoehe.Text.ToString <> String.Empty AndAlso tbGeschosshoehe.Text.ToString <> String.Empty Then
-                If Dblayer.InsertBezugsgroesse(m_datasource, m_EbbID, tbBenennung.Text.ToString, tbAbk.Text.ToString, tbNetto.Text.ToString, tbBrutto.Text.ToString, tbLichteRaumhoehe.Text.ToString,
-                                               tbGeschosshoehe.Text.ToString, tbBruttovol.Text.ToString, m_UID, tbJahr.Value.ToString) Then
+            If tbBenennung.Text <> String.Empty AndAlso tbBrutto.Text <> String.Empty AndAlso tbNetto.Text <> String.Empty AndAlso tbLichteRaumhoehe.Text <> String.Empty AndAlso tbGeschosshoehe.Text <> String.Empty Then
+                If Dblayer.InsertBezugsgroesse(m_datasource, m_EbbID, tbBenennung.Text, tbAbk.Text, tbNetto.Text, tbBrutto.Text, tbLichteRaumhoehe.Text,
+                                               tbGeschosshoehe.Text, tbBruttovol.Text, m_UID, tbJahr.Value.ToString) Then
                     'z.B. in Grid neu laden
                     LoadDatenBezug(m_EbbID)
                     'Eingabefelder leeren
@@ -286,15 +286,13 @@ Partial Public Class EMExEinMain : Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
             Select Case dgZaehler.Columns(e.ColumnIndex).Name
                 Case "colDokument"
-                    Dim LiegID As String = m_LiegID
-
                     ' Without a Liegenschaft there is no path or project policy, so the document
                     ' dialog is not opened.
-                    If (LiegID <> String.Empty) Then
+                    If (m_LiegID <> String.Empty) Then
 
                         ' Writing is allowed if either the project-dependent policy or the
                         ' tool-wide policy for ProvidedName allows it.
-                        Dim allowWrite As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, LiegID)
+                        Dim allowWrite As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, m_LiegID)
                         Dim allowWriteTool As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedName)
 
                         ' Documents are stored in an ENERGIEMANAGEMENT subfolder of the path the

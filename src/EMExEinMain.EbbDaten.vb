@@ -159,7 +159,7 @@ Partial Public Class EMExEinMain
 
         ' The fields are set before the loaders run, because LoadDatenLiegInfo builds its query
         ' from m_EbbID and not from its parameter.
-        m_LiegID = (row.Cells("colLiegID").Value.ToString())
+        m_LiegID = row.Cells("colLiegID").Value.ToString()
         m_EbbID = row.Cells("colEbbID").Value
         LoadDatenZaehler(m_EbbID)
         LoadDatenLiegInfo(m_EbbID)
@@ -423,7 +423,7 @@ Partial Public Class EMExEinMain
                 PanelAbgeschlossenB.BackColor = Color.Green
             End If
             Dim newrow As DataRow = dt.NewRow
-            newrow.Item("benennung") = ("SUMME:")
+            newrow.Item("benennung") = "SUMME:"
             newrow.Item("flaecheNetto") = nettsumme
             newrow.Item("flaechebrutto") = bruttosumme
             newrow.Item("behbruttovol") = volsumme

@@ -125,7 +125,7 @@ Partial Public Class EMExEinMain
     End Sub
 
     Private Sub cmdHelp_Click(sender As Object, e As EventArgs)
-        PlugInLib.PlugInManager.ShowHelp(CType(Me, Control), "ms-its:hilfesystem.chm::/EnergiemanagementExterneEingabe.chm::/EnergiemanagementExterneEingabe.htm#Ueberschrift")
+        PlugInLib.PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm::/EnergiemanagementExterneEingabe.chm::/EnergiemanagementExterneEingabe.htm#Ueberschrift")
     End Sub
 
     Private Sub cmnuOrdner_Click(sender As Object, e As EventArgs) Handles cmnuOrdner.Click

@@ -236,14 +236,13 @@ Partial Public Class EMExEinMain
                             'Prozentzahlen schreiben für den PERIODENVERGLEICH
                             If dgReportEKZ.Columns(c).Name = "colAgmeh3" AndAlso r > 0 AndAlso Not IsDBNull(dgReportEKZ.Rows(r).Cells("colSgmeh").Value) AndAlso dgReportEKZ.Rows(r).Cells("colSgmeh").Value > 0 AndAlso Not IsDBNull(dgReportEKZ.Rows(r - 1).Cells("colSgmko").Value) AndAlso Not IsDBNull(dgReportEKZ.Rows(r - 1).Cells("colSgmeh").Value) AndAlso dgReportEKZ.Rows(r - 1).Cells("colSgmeh").Value > 0 Then
                                 Dim sgmko As Double = dgReportEKZ.Rows(r).Cells("colSgmko").Value / dgReportEKZ.Rows(r).Cells("colSgmeh").Value
-                                Dim sgmkoVor1 As Double = dgReportEKZ.Rows(r - 1).Cells("colSgmko").Value / dgReportEKZ.Rows(r - 1).Cells("colSgmeh").Value
+                                Dim sgmkoVor As Double = dgReportEKZ.Rows(r - 1).Cells("colSgmko").Value / dgReportEKZ.Rows(r - 1).Cells("colSgmeh").Value
                                 Dim sgmkoVor2 As Double
                                 If dgReportEKZ.Rows(r).Cells("colEnArt").Value <> dgReportEKZ.Rows(r - 1).Cells("colEnArt").Value Then
                                     sgmkoVor2 = 0
                                 Else
                                     sgmkoVor2 = sgmko
                                 End If
-                                Dim sgmkoVor As Double = sgmkoVor1
                                 If Not IsDBNull(sgmkoVor) Then
                                     Dim agmeh3 As Double
                                     agmeh3 = (sgmkoVor2 / sgmkoVor * 100) - 100

@@ -14,8 +14,6 @@ Partial Public Class EMExEinMain
         ' Any exception ends the whole pass with a message. Cells after the failing one keep
         ' their loaded values.
         Try
-            Dim DT As DataTable = dgReport.DataSource
-
             Dim i, j As Integer
             Dim s, sGjAlt, sgmeh, sgmkoAlt, sgmko As Double
             Dim sgmeh2 As Double
@@ -59,7 +57,7 @@ Partial Public Class EMExEinMain
                                             ' before gives 1100 / 1000 * 100 - 100 = 10.00. A
                                             ' result of exactly -100 means no consumption this
                                             ' year, so the cell is left blank.
-                                            s = CDbl(s) / sGjAlt * 100 - 100 'VJ-Abweichung
+                                            s = s / sGjAlt * 100 - 100 'VJ-Abweichung
                                             If s = -100 Then
                                                 dgReport.Rows(i).Cells("colAgmeh").Value = ""
                                             Else
@@ -84,7 +82,7 @@ Partial Public Class EMExEinMain
                                             If sgmko > 0 Then
                                                 ' Same formula for cost. For example, 2400 against
                                                 ' 2000 gives 20.00, and -100 is blanked.
-                                                s = CDbl(s) / sgmko * 100 - 100 'VJ-Abweichung
+                                                s = s / sgmko * 100 - 100 'VJ-Abweichung
                                                 If s = -100 Then
                                                     dgReport.Rows(i).Cells("colAgmeh2").Value = ""
                                                 Else
@@ -134,7 +132,7 @@ Partial Public Class EMExEinMain
                                         If IsDBNull(sgmkoAlt) = False Then
                                             ' For example, 0.30 against 0.25 gives 0.30 / 0.25 *
                                             ' 100 - 100 = 20.00.
-                                            s = CDbl(sgmeh) / sgmkoAlt * 100 - 100 'VJ-Abweichung
+                                            s = sgmeh / sgmkoAlt * 100 - 100 'VJ-Abweichung
                                             If s = -100 Then
                                                 dgReport.Rows(i).Cells("colAgmeh3").Value = ""
                                             Else

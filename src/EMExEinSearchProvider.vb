@@ -98,7 +98,7 @@ Public Class EMExEinSearchProvider
                             Try
                                 ' Each row is checked against the policy of its own site (LIEGID).
                                 ' If the lookup throws, the row is removed as well.
-                                Dim rp As Secure.Interface.ISecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("EnergiemanagementExterneEingabe", row.Item("LIEGID").ToString & "")
+                                Dim rp As Secure.Interface.ISecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("EnergiemanagementExterneEingabe", row.Item("LIEGID").ToString)
                                 If Not rp.AllowRead Then
                                     deleteRows.Add(row)
                                 End If

@@ -856,13 +856,10 @@ Public Class FAuslesen
             Dim ZaehlerNR As String = dgZaehler.Rows(e.RowIndex).Cells("colZaehlernr").Value.ToString
 
             If dgZaehler.Columns(e.ColumnIndex).Name = "colDokument" Then
-                Dim liegid As String = m_LiegID
-
-
                 ' Without a property ID there is no project for the project-dependent policy, so
                 ' no upload is offered.
-                If liegid <> String.Empty Then
-                    Dim local_secpolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("EnergiemanagementExterneEingabe", liegid)
+                If m_LiegID <> String.Empty Then
+                    Dim local_secpolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("EnergiemanagementExterneEingabe", m_LiegID)
 
                     Dim secpolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("EnergiemanagementExterneEingabe")
 

@@ -53,8 +53,7 @@ Public Class FBezug
                 Exit Sub
             End If
             Dim strsql As String = "select * from T_EM_ENERGIE_EXTERNE_EINGABE_BEZUGSGROESSEN where ebbid=" & ebbIdValue.ToString(Globalization.CultureInfo.InvariantCulture)
-            Dim dtab As DataTable = m_ds.RunQuery(strsql)
-            dgBezugsgroessen.DataSource = dtab
+            dgBezugsgroessen.DataSource = m_ds.RunQuery(strsql)
         Catch ex As Exception
             ' Errors are only logged, and the grid keeps whatever it showed before.
             LogHandler.LogError(GetType(FBezug), "Fehler beim Laden der Daten.", ex)
@@ -68,7 +67,7 @@ Public Class FBezug
                 ' Only Benennung is required. The other fields go to the insert as raw text and
                 ' are not checked here. The inputs are cleared only when the insert returns True,
                 ' so a failed insert keeps them for another try.
-                If Dblayer.InsertBezugsgroesse(m_ds, m_EBBID, tbBenennung.Text.ToString, tbAbk.Text.ToString, tbNetto.Text.ToString, tbBrutto.Text.ToString, tbLichteRaumhoehe.Text.ToString, tbGeschossflaeche.Text.ToString, tbBruttovol.Text.ToString, m_UID, "") Then
+                If Dblayer.InsertBezugsgroesse(m_ds, m_EBBID, tbBenennung.Text, tbAbk.Text, tbNetto.Text, tbBrutto.Text, tbLichteRaumhoehe.Text, tbGeschossflaeche.Text, tbBruttovol.Text, m_UID, "") Then
                     ' This reloads from the database so that the new row appears.
                     LoadDaten()
                     tbBenennung.Text = ""

@@ -399,9 +399,9 @@ Public Class FEingabe
         Try
             For Each r As DataRow In m_dt.Rows
                 If lbEnergietraeger.ReadOnly = False Then
-                    r("energietraeger") = lbEnergietraeger.Text.ToString
-                    r("mengeneinheit") = lbMengeneinheit.Text.ToString
-                    r("verbrauchsstelle") = lbVerbrauchsstelle.Text.ToString
+                    r("energietraeger") = lbEnergietraeger.Text
+                    r("mengeneinheit") = lbMengeneinheit.Text
+                    r("verbrauchsstelle") = lbVerbrauchsstelle.Text
                 End If
 
                 Dblayer.UpdateEintrag(m_ds, r("autoid").ToString, m_ZaehlerArt, r("zaehler_id").ToString, r("ebbid").ToString, "", r("energietraeger").ToString,
@@ -409,7 +409,7 @@ Public Class FEingabe
                                r("einkaufsmenge").ToString, r("kostennetto").ToString, r("zaehlerkonstante").ToString, r("einfachtarif").ToString, r("wintertag").ToString,
                                r("winternacht").ToString, r("sommertag").ToString, r("sommernacht").ToString, r("winter").ToString, r("sommer").ToString,
                                r("tag").ToString, r("nacht").ToString, r("verbrauch").ToString, r("preisdurchschnitt").ToString, r("kanalverrechnung").ToString, r("anmerkung").ToString, r("lagerstand").ToString,
-                               tbBemerkung.Text.ToString(), m_UID, cmbStatus.Text)
+                               tbBemerkung.Text, m_UID, cmbStatus.Text)
             Next
             MsgBox("Speichern erfolgreich", vbInformation)
         Catch ex As Exception
@@ -522,7 +522,6 @@ Public Class FEingabe
     ''' </summary>
     Private Sub txt_KeyPress(sender As Object, e As KeyPressEventArgs)
         Dim txt As TextBox = DirectCast(sender, TextBox)
-        Dim formatInfo As Globalization.NumberFormatInfo = Globalization.CultureInfo.CurrentCulture.NumberFormat
 
         If (Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsDigit(e.KeyChar) AndAlso e.KeyChar <> m_VerbauchFormatInfo.NumberDecimalSeparator) Then
             e.Handled = True

@@ -136,7 +136,7 @@ Public Class FLiegInfo
         Try
             ' The first responsible person is saved as the displayed name, not as the person
             ' number kept in Tag.
-            If Dblayer.InsertLiegInfo(m_ds, CStr(m_ebbID), Me.tbWirtschaftskoerper.Text.ToString, Me.tbStrasse.Text.ToString, Me.tbPLZ.Text.ToString, Me.tbOrt.Text.ToString, Me.tbTel.Text.ToString, Me.tbEmail.Text.ToString, Me.tbErsteVerantwortlicher.Text.ToString, Me.tbErsterTel.Text.ToString, Me.tbZweiterVerantwortlicher.Text.ToString, Me.tbZweiterTel.Text.ToString, m_uid) Then
+            If Dblayer.InsertLiegInfo(m_ds, CStr(m_ebbID), Me.tbWirtschaftskoerper.Text, Me.tbStrasse.Text, Me.tbPLZ.Text, Me.tbOrt.Text, Me.tbTel.Text, Me.tbEmail.Text, Me.tbErsteVerantwortlicher.Text, Me.tbErsterTel.Text, Me.tbZweiterVerantwortlicher.Text, Me.tbZweiterTel.Text, m_uid) Then
                 MsgBox("Speicherung erfolgreich. ", MsgBoxStyle.Information)
                 ' Save stays enabled when the insert returns False or throws, so it can be tried
                 ' again.

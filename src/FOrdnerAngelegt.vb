@@ -11,7 +11,6 @@ Public Class FOrdnerAngelegt
             Dim sSQL As String, sStandartPath As String
             InitializeComponent()
             m_ds = ds
-            sSQL = ""
             sStandartPath = "L:\FM_VIEW\GBM"
             sSQL = "select distinct  lieg_id,Wirtschaftskoerper,Objekttyp from t_em_ebb_rkv " & vbNewLine
             ' The left join keeps ids without a T_LIEGENSCHAFT row; their type and unit then show
