@@ -1,5 +1,5 @@
 -- Sample data of the host stand-in: a small town's buildings with their meters, entries and
--- documents, so that every job of PLAN.md has something to show. "Today" is in 2026, the panel
+-- documents, so that every job of the panel has something to show. "Today" is in 2026, the panel
 -- presets last year: entries are for 2025, reports compare 2023-2025. The signed-in user is
 -- ixUser 7 'Muster Max', PNR 0004711 (stubs/host.settings).
 

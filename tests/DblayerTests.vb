@@ -19,10 +19,10 @@ Public Class DblayerTests
         Return ds.RunQuery(sql, p)
     End Function
 
-    ' --- AddDocCat (J01: the panel's start registers its document category) ---
+    ' --- AddDocCat (the panel's start registers its document category) ---
 
     <Fact>
-    Public Sub J01_AddDocCat_CreatesCategoryAndItsWordsOnce()
+    Public Sub AddDocCat_CreatesCategoryAndItsWordsOnce()
         Dim ds = FreshDatabase()
         GarlaRen.Dblayer.AddDocCat(ds)
         GarlaRen.Dblayer.AddDocCat(ds)
@@ -31,10 +31,10 @@ Public Class DblayerTests
         Assert.Empty(Messages)
     End Sub
 
-    ' --- GetEbbs (J01/J03: the building list by security level) ---
+    ' --- GetEbbs (the building list by security level) ---
 
     <Fact>
-    Public Sub J01_GetEbbs_WithoutPnrListsNamedVisibleBuildingsWithAddress()
+    Public Sub GetEbbs_WithoutPnrListsNamedVisibleBuildingsWithAddress()
         Dim ds = FreshDatabase()
         Dim dt = GarlaRen.Dblayer.GetEbbs(ds)
         ' 6 is hidden, 7 has no name; ordered by name
@@ -51,7 +51,7 @@ Public Class DblayerTests
     <Theory>
     <InlineData("0004711", "", "3,1")>
     <InlineData("0004711", "7", "4,3,1")>
-    Public Sub J03_GetEbbs_PnrAndUserIdLimitToOwnBuildings(pnr As String, userId As String, expected As String)
+    Public Sub GetEbbs_PnrAndUserIdLimitToOwnBuildings(pnr As String, userId As String, expected As String)
         Dim ds = FreshDatabase()
         ' pnr1/pnr2 = PNR (1, 3; 6 is hidden); with the user ID also 4 ('7;' in externeUserID)
         Dim dt = If(userId = "", GarlaRen.Dblayer.GetEbbs(ds, pnr), GarlaRen.Dblayer.GetEbbs(ds, pnr, userId))
@@ -59,10 +59,10 @@ Public Class DblayerTests
         Assert.Empty(Messages)
     End Sub
 
-    ' --- GetUserNameByUserID (J04/J17: "changed by") ---
+    ' --- GetUserNameByUserID ("changed by") ---
 
     <Fact>
-    Public Sub J04_GetUserNameByUserID_NameOrReplacementText()
+    Public Sub GetUserNameByUserID_NameOrReplacementText()
         Dim ds = FreshDatabase()
         Const missing = "Person in RKV-View nicht mehr vorhanden"
         Assert.Equal("Muster Max", GarlaRen.Dblayer.GetUserNameByUserID(ds, 7, missing))
@@ -74,12 +74,12 @@ Public Class DblayerTests
         Assert.Empty(Messages)
     End Sub
 
-    ' --- GetZaehlerByEBBID (J04: the panel's meter list; J19: the readout's acknowledged list) ---
+    ' --- GetZaehlerByEBBID (the panel's meter list, the readout's acknowledged list) ---
 
     <Theory>
     <InlineData("2025", "101,102,103,104,105")>
     <InlineData("2021", "101,102,103,104,106")>
-    Public Sub J04_GetZaehlerByEBBID_MetersActiveInTheYear(jahr As String, expected As String)
+    Public Sub GetZaehlerByEBBID_MetersActiveInTheYear(jahr As String, expected As String)
         Dim ds = FreshDatabase()
         ' 106 ended 2020 (listed the year after), 105 began 2024, 104 ended mid-2024
         Dim dt = GarlaRen.Dblayer.GetZaehlerByEBBID(ds, 1, "100001", jahr)
@@ -90,7 +90,7 @@ Public Class DblayerTests
     End Sub
 
     <Fact>
-    Public Sub J04_GetZaehlerByEBBID_DocumentCountOfTheYearPlusAssignments()
+    Public Sub GetZaehlerByEBBID_DocumentCountOfTheYearPlusAssignments()
         Dim ds = FreshDatabase()
         ' 101: one invoice per year; 102: an invoice of 2025 and an assignment (any year)
         Dim y2025 = GarlaRen.Dblayer.GetZaehlerByEBBID(ds, 1, "100001", "2025")
@@ -118,7 +118,7 @@ Public Class DblayerTests
     <InlineData(True, False, False, "301")>
     <InlineData(True, False, True, "301,302")>
     <InlineData(True, True, True, "301,302,303")>
-    Public Sub J19_GetZaehlerByEBBID_AcknowledgedByStatusBoxes(abgeschlossen As Boolean, offen As Boolean, bearbeitung As Boolean, expected As String)
+    Public Sub GetZaehlerByEBBID_AcknowledgedByStatusBoxes(abgeschlossen As Boolean, offen As Boolean, bearbeitung As Boolean, expected As String)
         Dim ds = FreshDatabase()
         Query(ds, "insert into T_EM_ENERGIE_EXTERNE_EINGABE (zaehler_id, ebbid, jahr, gruppe, status, abgeschlossen) values (@p0, @p1, @p2, @p3, @p4, @p5)",
               "303", 3, "2025", "10", "Offen", True)
@@ -131,10 +131,10 @@ Public Class DblayerTests
         Assert.Empty(Messages)
     End Sub
 
-    ' --- GetSearchProviderData (J16: the search provider's rows) ---
+    ' --- GetSearchProviderData (the search provider's rows) ---
 
     <Fact>
-    Public Sub J16_GetSearchProviderData_OneRowPerMeterAndYearOfItsLifetime()
+    Public Sub GetSearchProviderData_OneRowPerMeterAndYearOfItsLifetime()
         Dim ds = FreshDatabase()
         Dim dt = GarlaRen.Dblayer.GetSearchProviderData(ds, "", "")
         Dim years = Function(id As String) dt.Select("Zaehler_id = '" & id & "'").Select(Function(r) CInt(r("jahr"))).Distinct().OrderBy(Function(y) y).ToList()
@@ -164,7 +164,7 @@ Public Class DblayerTests
     <InlineData("", "", "102,303,402,501,601")>
     <InlineData("0004711", "", "102,303")>
     <InlineData("0004711", "7", "102,303,402")>
-    Public Sub J16_GetSearchProviderData_FilterAndUserLimitRows(pnr As String, userId As String, expected As String)
+    Public Sub GetSearchProviderData_FilterAndUserLimitRows(pnr As String, userId As String, expected As String)
         Dim ds = FreshDatabase()
         ds.ExcecuteNonQuery("insert into T_EM_ZAEHLER (ZAEHLER_ID, ZAEHLER_NR, ZAEHLER_NAME, EBB_ID, gruppe, energietraeger, TARIF_ID, ZAEHL_JA, DATUM_BEGINN, DATUM_ENDE) values (601, 'ST-6001', 'Strom Lager', 6, 10, 3, 3, 'J', '201501010000', '')")
         Dim pars As New List(Of DbParameter) From {ds.GetNewParameter("@sp0", "2025"), ds.GetNewParameter("@sp1", "2025"), ds.GetNewParameter("@sp2", "%Strom%")}
@@ -174,10 +174,10 @@ Public Class DblayerTests
         Assert.Empty(Messages)
     End Sub
 
-    ' --- Entries of a meter (J17: FEingabe) ---
+    ' --- Entries of a meter (FEingabe) ---
 
     <Fact>
-    Public Sub J17_InsertEintrag_AddsOpenEntryOfTheYear()
+    Public Sub InsertEintrag_AddsOpenEntryOfTheYear()
         Dim ds = FreshDatabase()
         Assert.True(GarlaRen.Dblayer.InsertEintrag(ds, GarlaRen.ZaehlerArt.Erdgas, "105", "1", "2025", "2"))
         Dim dt = ds.RunQuery("select zaehler_id, ebbid, jahr, gruppe, abgeschlossen, status from T_EM_ENERGIE_EXTERNE_EINGABE where zaehler_id = '105'")
@@ -206,7 +206,7 @@ Public Class DblayerTests
     <InlineData(GarlaRen.ZaehlerArt.Wasser, "mengeneinheit,verbrauchsstelle,ablesedatum,zaehlerstand,kanalverrechnung")>
     <InlineData(GarlaRen.ZaehlerArt.Holz, "energietraeger,mengeneinheit,verbrauchsstelle,ablesedatum,einkaufsmenge,kostennetto,lagerstand")>
     <InlineData(GarlaRen.ZaehlerArt.Motoren, "mengeneinheit,ablesedatum,verbrauch,preisdurchschnitt")>
-    Public Sub J17_UpdateEintrag_WritesTheColumnsOfTheMeterKind(kind As GarlaRen.ZaehlerArt, written As String)
+    Public Sub UpdateEintrag_WritesTheColumnsOfTheMeterKind(kind As GarlaRen.ZaehlerArt, written As String)
         Dim ds = FreshDatabase()
         Assert.True(GarlaRen.Dblayer.InsertEintrag(ds, kind, "105", "1", "2026", "2"))
         Dim autoid = CInt(ds.GetValue("select max(autoid) from T_EM_ENERGIE_EXTERNE_EINGABE"))
@@ -239,7 +239,7 @@ Public Class DblayerTests
     End Sub
 
     <Fact>
-    Public Sub J17_GetZaehlerDaten_MeterOfTheBuildingWithItsEnergyCarrier()
+    Public Sub GetZaehlerDaten_MeterOfTheBuildingWithItsEnergyCarrier()
         Dim ds = FreshDatabase()
         Dim dt = GarlaRen.Dblayer.GetZaehlerDaten(ds, "102", "1")
         Assert.Equal(1, dt.Rows.Count)
@@ -251,7 +251,7 @@ Public Class DblayerTests
     End Sub
 
     <Fact>
-    Public Sub J17_DeleteZaehlerDatenByAutoid_DeletesTheRowAndReportsSuccess()
+    Public Sub DeleteZaehlerDatenByAutoid_DeletesTheRowAndReportsSuccess()
         Dim ds = FreshDatabase()
         Dim autoid = CInt(ds.GetValue("select autoid from T_EM_ENERGIE_EXTERNE_EINGABE where zaehler_id = '103' and jahr = '2025'"))
         Dim before = CLng(ds.GetValue("select count(*) from T_EM_ENERGIE_EXTERNE_EINGABE"))
@@ -266,7 +266,7 @@ Public Class DblayerTests
     <Theory>
     <InlineData("102", 1, True, "Offen")>
     <InlineData("101", 0, False, "")>
-    Public Sub J17_UpdateEingabeQuittieren_SetsFlagAndStatusOfMeterAndYear(zaehlerId As String, abgeschlossen As Integer, flag As Boolean, status As String)
+    Public Sub UpdateEingabeQuittieren_SetsFlagAndStatusOfMeterAndYear(zaehlerId As String, abgeschlossen As Integer, flag As Boolean, status As String)
         Dim ds = FreshDatabase()
         Dim others = ds.RunQuery("select autoid, status, abgeschlossen from T_EM_ENERGIE_EXTERNE_EINGABE where not (zaehler_id = @p0 and jahr = '2025') order by autoid", {ds.GetNewParameter("@p0", zaehlerId)})
         Assert.True(GarlaRen.Dblayer.UpdateEingabeQuittieren(ds, zaehlerId, "1", "2025", abgeschlossen))
@@ -281,10 +281,10 @@ Public Class DblayerTests
         Assert.Empty(Messages)
     End Sub
 
-    ' --- Reference sizes (J06: the panel; J19: the readout; J23: FBezug) ---
+    ' --- Reference sizes (the panel, the readout, FBezug) ---
 
     <Fact>
-    Public Sub J06_GetBezugsgroessenByJahrEbbID_AllOfTheYearOrOnlyAcknowledged()
+    Public Sub GetBezugsgroessenByJahrEbbID_AllOfTheYearOrOnlyAcknowledged()
         Dim ds = FreshDatabase()
         Assert.Equal("Hauptgebäude,Zubau", Values(GarlaRen.Dblayer.GetBezugsgroessenByJahrEbbID(ds, "2025", "1"), "benennung"))
         Assert.Equal(0, GarlaRen.Dblayer.GetBezugsgroessenByJahrEbbID(ds, "2025", "1", 1).Rows.Count)
@@ -294,7 +294,7 @@ Public Class DblayerTests
     End Sub
 
     <Fact>
-    Public Sub J06_CopyBezugsgroessen_CopiesLastYearsRowsOrReturnsFalse()
+    Public Sub CopyBezugsgroessen_CopiesLastYearsRowsOrReturnsFalse()
         Dim ds = FreshDatabase()
         ' Mittelschule 2025 (acknowledged) to 2026: a new, not acknowledged row by the user
         Assert.True(GarlaRen.Dblayer.CopyBezugsgroessen(ds, "3", "2025", "2026", 7))
@@ -314,7 +314,7 @@ Public Class DblayerTests
     End Sub
 
     <Fact>
-    Public Sub J06_InsertBezugsgroesse_AddsRowOfTheYear()
+    Public Sub InsertBezugsgroesse_AddsRowOfTheYear()
         Dim ds = FreshDatabase()
         Assert.True(GarlaRen.Dblayer.InsertBezugsgroesse(ds, "5", "Halle", "HA", "1.200", "1.350", "8,5", "9", "12.150,00", 7, "2025"))
         Dim dt = GarlaRen.Dblayer.GetBezugsgroessenByJahrEbbID(ds, "2025", "5")
@@ -332,7 +332,7 @@ Public Class DblayerTests
     <Theory>
     <InlineData("1", 1, True, "Offen")>
     <InlineData("3", 0, False, "")>
-    Public Sub J06_SetBezugsgroessenQuittieren_SetsFlagAndStatusOfTheYear(ebbId As String, abgeschlossen As Integer, flag As Boolean, status As String)
+    Public Sub SetBezugsgroessenQuittieren_SetsFlagAndStatusOfTheYear(ebbId As String, abgeschlossen As Integer, flag As Boolean, status As String)
         Dim ds = FreshDatabase()
         Const otherSql = "select status || '/' || abgeschlossen as s from T_EM_ENERGIE_EXTERNE_EINGABE_BEZUGSGROESSEN where not (ebbid = @p0 and jahr = '2025') order by autoid"
         ' another building's reference sizes of the year acknowledged, so that both ways show a change there
@@ -350,10 +350,10 @@ Public Class DblayerTests
         Assert.Empty(Messages)
     End Sub
 
-    ' --- Liegenschaft data (J04/J19: address; J24: FLiegInfo) ---
+    ' --- Liegenschaft data (address; FLiegInfo) ---
 
     <Fact>
-    Public Sub J04_GetTLiegenschaftsDaten_AddressOfTheLiegenschaft()
+    Public Sub GetTLiegenschaftsDaten_AddressOfTheLiegenschaft()
         Dim ds = FreshDatabase()
         Dim dt = GarlaRen.Dblayer.GetTLiegenschaftsDaten("100004", ds)
         Assert.Equal(1, dt.Rows.Count)
@@ -365,7 +365,7 @@ Public Class DblayerTests
     End Sub
 
     <Fact>
-    Public Sub J24_InsertLiegInfo_StoresEachFieldInItsColumn()
+    Public Sub InsertLiegInfo_StoresEachFieldInItsColumn()
         Dim ds = FreshDatabase()
         Assert.True(GarlaRen.Dblayer.InsertLiegInfo(ds, "8", "WK", "Str", "PLZ", "Ort", "Tel", "Mail", "V1", "T1", "V2", "T2", 7))
         Dim dt = ds.RunQuery("select * from T_EM_ENERGIE_EXTERNE_EINGABE_LIEGINFO")

@@ -1,4 +1,4 @@
-' Jobs of the dialogs (J13/J17-J24): FEingabe, MeterNumberForm, FAuslesen, FOrdnerAngelegt,
+' The dialogs: FEingabe, MeterNumberForm, FAuslesen, FOrdnerAngelegt,
 ' PnrLiegForm, FDokumenteVerschiebenEBB, FBezug and FLiegInfo, each opened the way the plug-in
 ' opens it, and the rules they rest on.
 Imports System.IO
@@ -106,7 +106,7 @@ Public Class DialogTests
 
 #End Region
 
-#Region "J17 FEingabe"
+#Region "FEingabe"
 
     <Theory>
     <InlineData(ZaehlerArt.Fernwaerme, "colZaehlerstand")>
@@ -116,7 +116,7 @@ Public Class DialogTests
     <InlineData(ZaehlerArt.Wasser, "colZaehlerstand,colKanalverrechnung")>
     <InlineData(ZaehlerArt.Holz, "colEinkaufsmenge,colkostenNetto,colLagerstand")>
     <InlineData(ZaehlerArt.Motoren, "colVerbrauch,colDurchschnitt")>
-    Public Sub J17_FEingabe_ShowsTheColumnsOfItsMeterKind(art As ZaehlerArt, kindColumns As String)
+    Public Sub FEingabe_ShowsTheColumnsOfItsMeterKind(art As ZaehlerArt, kindColumns As String)
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, art, "1", "101", "1")
         Assert.Equal("colAblesedatum," & kindColumns & ",colAnmerkung,colDelete", VisibleColumns(Find(Of DataGridView)(f, "dgEingabe")))
@@ -126,7 +126,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J17_FEingabe_AddAppendsAnEmptyRow()
+    Public Sub FEingabe_AddAppendsAnEmptyRow()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Erdgas, "1", "105", "2")
         Dim grid = Find(Of DataGridView)(f, "dgEingabe")
@@ -142,7 +142,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J17_FEingabe_EditsAblesedatumWithTheCalendar()
+    Public Sub FEingabe_EditsAblesedatumWithTheCalendar()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", "103", "20")
         Dim grid = Find(Of DataGridView)(f, "dgEingabe")
@@ -162,7 +162,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J17_FEingabe_EditsZaehlerstandAndSavesIt()
+    Public Sub FEingabe_EditsZaehlerstandAndSavesIt()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", "103", "20")
         Dim grid = Find(Of DataGridView)(f, "dgEingabe")
@@ -180,7 +180,7 @@ Public Class DialogTests
     ''' <summary>Status and remark are set in the review (opened from FAuslesen) and go into
     ''' every row of the meter and year.</summary>
     <Fact>
-    Public Sub J17_FEingabe_SaveWritesStatusAndRemarkIntoEveryRow()
+    Public Sub FEingabe_SaveWritesStatusAndRemarkIntoEveryRow()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Fernwaerme, "1", "101", "1", mode:=AnzeigeEnum.InterneEingabeAuslesen)
         Assert.Equal(2, Find(Of DataGridView)(f, "dgEingabe").Rows.Count)
@@ -198,7 +198,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J17_FEingabe_DeleteAsksAndRemovesTheRow()
+    Public Sub FEingabe_DeleteAsksAndRemovesTheRow()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", "103", "20")
         Dim grid = Find(Of DataGridView)(f, "dgEingabe")
@@ -216,7 +216,7 @@ Public Class DialogTests
     <Theory>
     <InlineData("101", "True", 2)>
     <InlineData("103", "False", 1)>
-    Public Sub J17_FEingabe_DeleteOnlyUnlockedWithWriteRight(zaehlerId As String, writeRight As String, count As Integer)
+    Public Sub FEingabe_DeleteOnlyUnlockedWithWriteRight(zaehlerId As String, writeRight As String, count As Integer)
         Dim ds = FreshDatabase()
         TORTERIO.HostSettings.Values("Policy.EnergiemanagementExterneEingabe.AllowWrite") = writeRight
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", zaehlerId, "20")
@@ -228,7 +228,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J17_FEingabe_AcknowledgeLocksTheEntries()
+    Public Sub FEingabe_AcknowledgeLocksTheEntries()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", "103", "20")
         Answer(DialogResult.Yes)
@@ -245,7 +245,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J17_FEingabe_AcknowledgeWithoutRowsOffersAnEmptyRow()
+    Public Sub FEingabe_AcknowledgeWithoutRowsOffersAnEmptyRow()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Erdgas, "1", "105", "2")
         Answer(DialogResult.Yes, DialogResult.Yes)
@@ -259,7 +259,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J17_FEingabe_RevokeUnlocksTheEntries()
+    Public Sub FEingabe_RevokeUnlocksTheEntries()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Fernwaerme, "1", "101", "1")
         Dim revoke = Find(Of Button)(f, "cmdQuittierungAufheben")
@@ -275,7 +275,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J17_FEingabe_CloseWithUnsavedChangesAsksAndSaves()
+    Public Sub FEingabe_CloseWithUnsavedChangesAsksAndSaves()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", "103", "20")
         EditCell(Find(Of DataGridView)(f, "dgEingabe"), "colZaehlerstand", 0, "1600")
@@ -288,7 +288,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J17_FEingabe_FinishSavesAndCloses()
+    Public Sub FEingabe_FinishSavesAndCloses()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", "103", "20")
         EditCell(Find(Of DataGridView)(f, "dgEingabe"), "colZaehlerstand", 0, "1700")
@@ -308,7 +308,7 @@ Public Class DialogTests
     <InlineData(ZaehlerArt.Wasser, "1", "103", "20")>
     <InlineData(ZaehlerArt.Holz, "3", "302", "3")>
     <InlineData(ZaehlerArt.Motoren, "4", "401", "30")>
-    Public Sub J17_FEingabe_SaveWritesTheColumnsOfEachKind(art As ZaehlerArt, ebbId As String, zaehlerId As String, gruppe As String)
+    Public Sub FEingabe_SaveWritesTheColumnsOfEachKind(art As ZaehlerArt, ebbId As String, zaehlerId As String, gruppe As String)
         Dim ds = FreshDatabase()
         Dim jahr = CStr(Now.Year)
         Dim f = OpenEingabe(ds, art, ebbId, zaehlerId, gruppe, jahr)
@@ -340,7 +340,7 @@ Public Class DialogTests
     <InlineData("1.5", "15", 1)>
     <InlineData("1,5,3", "1,53", 0)>
     <InlineData("1,5.3", "1,53", 0)>
-    Public Sub J17_FEingabe_ZaehlerstandTakesDigitsAndOneComma(keys As String, text As String, warnings As Integer)
+    Public Sub FEingabe_ZaehlerstandTakesDigitsAndOneComma(keys As String, text As String, warnings As Integer)
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", "103", "20")
         Dim box = DirectCast(BeginEdit(Find(Of DataGridView)(f, "dgEingabe"), "colZaehlerstand", 0), TextBox)
@@ -356,7 +356,7 @@ Public Class DialogTests
     <InlineData("1234,5", "1.234,5")>
     <InlineData("1.234,5", "1.234,5")>
     <InlineData("", "")>
-    Public Sub J17_FEingabe_ZaehlerstandIsFormattedAfterEdit(typed As String, shown As String)
+    Public Sub FEingabe_ZaehlerstandIsFormattedAfterEdit(typed As String, shown As String)
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", "103", "20")
         Dim grid = Find(Of DataGridView)(f, "dgEingabe")
@@ -370,7 +370,7 @@ Public Class DialogTests
     ''' <summary>The key filter belongs to Zählerstand: other text columns, edited after it in
     ''' the same grid, still take letters.</summary>
     <Fact>
-    Public Sub J17_FEingabe_KeyFilterStaysOnZaehlerstand()
+    Public Sub FEingabe_KeyFilterStaysOnZaehlerstand()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", "103", "20")
         Dim grid = Find(Of DataGridView)(f, "dgEingabe")
@@ -383,7 +383,7 @@ Public Class DialogTests
     ''' <summary>Read-only as FAuslesen opens it; in the panel's mode acknowledged entries lock
     ''' the form, open ones do not.</summary>
     <Fact>
-    Public Sub J17_FEingabe_ReviewModeIsReadOnly()
+    Public Sub FEingabe_ReviewModeIsReadOnly()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Strom, "1", "102", "10", mode:=AnzeigeEnum.InterneEingabeAuslesen)
         Assert.True(Find(Of DataGridView)(f, "dgEingabe").ReadOnly)
@@ -399,7 +399,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J17_FEingabe_QuittierenRefusedWhileUnsaved()
+    Public Sub FEingabe_QuittierenRefusedWhileUnsaved()
         Dim ds = FreshDatabase()
         Dim f = OpenEingabe(ds, ZaehlerArt.Wasser, "1", "103", "20")
         EditCell(Find(Of DataGridView)(f, "dgEingabe"), "colZaehlerstand", 0, "1600")
@@ -411,10 +411,10 @@ Public Class DialogTests
 
 #End Region
 
-#Region "J13/J19 FAuslesen"
+#Region "FAuslesen"
 
     <Fact>
-    Public Sub J13_DataEntryButton_OpensFAuslesen()
+    Public Sub DataEntryButton_OpensFAuslesen()
         FreshDatabase()
         Dim panel = ShowPanel()
         Find(Of Button)(panel, "cmdDatenEingabe").PerformClick()
@@ -428,7 +428,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J19_FAuslesen_TreeHoldsGroupsTypesAndBuildings()
+    Public Sub FAuslesen_TreeHoldsGroupsTypesAndBuildings()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         Dim tree = Find(Of TreeView)(f, "trvPool")
@@ -445,7 +445,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J19_FAuslesen_ListsAcknowledgedEntriesByYearAndStatus()
+    Public Sub FAuslesen_ListsAcknowledgedEntriesByYearAndStatus()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SelectNode(Find(Of TreeView)(f, "trvPool"), "EBB-Gebäudepool")
@@ -476,7 +476,7 @@ Public Class DialogTests
     <InlineData(False, True, True, "1,3", "101,301,302")>
     <InlineData(True, True, True, "1,2,3", "101,104,301,302")>
     <InlineData(False, False, False, "", "")>
-    Public Sub J19_FAuslesen_StatusBoxesSelectListAndMeters(offen As Boolean, bearbeitung As Boolean, abgeschlossen As Boolean, ebbIds As String, meterIds As String)
+    Public Sub FAuslesen_StatusBoxesSelectListAndMeters(offen As Boolean, bearbeitung As Boolean, abgeschlossen As Boolean, ebbIds As String, meterIds As String)
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         Dim tree = Find(Of TreeView)(f, "trvPool")
@@ -496,7 +496,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J19_FAuslesen_TypeNodeListsOnlyItsType()
+    Public Sub FAuslesen_TypeNodeListsOnlyItsType()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SetStatusBoxes(f, True, True, True)
@@ -506,7 +506,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J19_FAuslesen_SelectingABuildingShowsMetersReferenceSizesAndInfo()
+    Public Sub FAuslesen_SelectingABuildingShowsMetersReferenceSizesAndInfo()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SetStatusBoxes(f, True, True, True)
@@ -538,7 +538,7 @@ Public Class DialogTests
     <InlineData("Mittelschule Nord", "Mittelschule Nord", "Nordstraße 12")>
     <InlineData("Bauhof", "Bauhof", "Industriestraße 40")>
     <InlineData("Volksschule Am Bach", "Volksschule Am Bach", "Schulgasse 5")>
-    Public Sub J19_FAuslesen_InfoTakesTheMasterAddressOfAUniqueLink(building As String, name As String, street As String)
+    Public Sub FAuslesen_InfoTakesTheMasterAddressOfAUniqueLink(building As String, name As String, street As String)
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SelectNode(Find(Of TreeView)(f, "trvPool"), building)
@@ -549,7 +549,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J19_FAuslesen_ClickingAListedRowSelectsItsBuilding()
+    Public Sub FAuslesen_ClickingAListedRowSelectsItsBuilding()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         Dim tree = Find(Of TreeView)(f, "trvPool")
@@ -567,7 +567,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J19_FAuslesen_StatusOfReferenceSizesIsSaved()
+    Public Sub FAuslesen_StatusOfReferenceSizesIsSaved()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SelectNode(Find(Of TreeView)(f, "trvPool"), "Mittelschule Nord")
@@ -581,7 +581,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J19_FAuslesen_RevokesTheAcknowledgementOfReferenceSizes()
+    Public Sub FAuslesen_RevokesTheAcknowledgementOfReferenceSizes()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SelectNode(Find(Of TreeView)(f, "trvPool"), "Mittelschule Nord")
@@ -596,7 +596,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J19_FAuslesen_DocumentLinkOpensTheMetersDocuments()
+    Public Sub FAuslesen_DocumentLinkOpensTheMetersDocuments()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SetStatusBoxes(f, True, True, True)
@@ -618,7 +618,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J19_FAuslesen_EditIconOpensTheReadOnlyEntryForm()
+    Public Sub FAuslesen_EditIconOpensTheReadOnlyEntryForm()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SetStatusBoxes(f, True, True, True)
@@ -642,7 +642,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J19_FAuslesen_FilterBoxFiltersTheList()
+    Public Sub FAuslesen_FilterBoxFiltersTheList()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SelectNode(Find(Of TreeView)(f, "trvPool"), "EBB-Gebäudepool")
@@ -664,7 +664,7 @@ Public Class DialogTests
     ''' <summary>A key in the filter box starts the search after a pause: OnTimer filters the
     ''' list once the 250 ms timer finds the last key 100 ms old.</summary>
     <Fact>
-    Public Sub J19_FAuslesen_SearchRunsAfterATypingPause()
+    Public Sub FAuslesen_SearchRunsAfterATypingPause()
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SelectNode(Find(Of TreeView)(f, "trvPool"), "EBB-Gebäudepool")
@@ -692,7 +692,7 @@ Public Class DialogTests
     <Theory>
     <InlineData("O'Neil")>
     <InlineData("#1")>
-    Public Sub J19_FAuslesen_FilterRefusesSpecialCharacters(text As String)
+    Public Sub FAuslesen_FilterRefusesSpecialCharacters(text As String)
         Dim ds = FreshDatabase()
         Dim f = OpenAuslesen(ds)
         SelectNode(Find(Of TreeView)(f, "trvPool"), "EBB-Gebäudepool")
@@ -712,7 +712,7 @@ Public Class DialogTests
     <InlineData("Hort", "Kinderbetreuung", "EBB-Gebäudepool\Hort")>
     <InlineData("Sport und Freizeit", "Sport und Freizeit", "EBB-Gebäudepool\Sport und Freizeit")>
     <InlineData("Lager", Nothing, "EBB-Gebäudepool\Lager")>
-    Public Sub J19_FAuslesen_TreeGroupRule(name As String, gruppe As String, path As String)
+    Public Sub FAuslesen_TreeGroupRule(name As String, gruppe As String, path As String)
         Dim ds = FreshDatabase()
         ds.ExcecuteNonQuery("insert into T_EM_EBBTYP (typ_id, typbezeichnung, typgruppe) values (50, @p0, @p1)",
                             {ds.GetNewParameter("@p0", name), ds.GetNewParameter("@p1", If(gruppe, CObj(DBNull.Value)))})
@@ -730,7 +730,7 @@ Public Class DialogTests
     <Theory>
     <InlineData("False")>
     <InlineData("unlesbar")>
-    Public Sub J19_FAuslesen_TreeLeavesOutBuildingsWithoutReadRight(readRight As String)
+    Public Sub FAuslesen_TreeLeavesOutBuildingsWithoutReadRight(readRight As String)
         Dim ds = FreshDatabase()
         TORTERIO.HostSettings.Values("Policy.EnergiemanagementExterneEingabe.GroupLevel") = "200"
         TORTERIO.HostSettings.Values("Policy.EnergiemanagementExterneEingabe@100002.AllowRead") = readRight
@@ -743,12 +743,12 @@ Public Class DialogTests
 
 #End Region
 
-#Region "J18 MeterNumberForm"
+#Region "MeterNumberForm"
 
     <Theory>
     <InlineData("Strom", "10")>
     <InlineData("Öl/Flüssiggas", "3333")>
-    Public Sub J18_MeterNumberForm_CreatesAnEntryForGroupAndYear(typ As String, gruppe As String)
+    Public Sub MeterNumberForm_CreatesAnEntryForGroupAndYear(typ As String, gruppe As String)
         Dim ds = FreshDatabase()
         Dim f As New MeterNumberForm(ds, "1")
         f.Show()
@@ -765,7 +765,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J18_MeterNumberForm_EmptyNumberSavesNothing()
+    Public Sub MeterNumberForm_EmptyNumberSavesNothing()
         Dim ds = FreshDatabase()
         Dim before = ds.GetValue("select count(*) from T_EM_ENERGIE_EXTERNE_EINGABE")
         Dim f As New MeterNumberForm(ds, "1")
@@ -784,7 +784,7 @@ Public Class DialogTests
     <InlineData("Wasser/Kanal", "20")>
     <InlineData("Holz/Kohle", "3")>
     <InlineData("Motor", "30")>
-    Public Sub J18_MeterNumberForm_GroupNameGivesGroupId(gruppe As String, id As String)
+    Public Sub MeterNumberForm_GroupNameGivesGroupId(gruppe As String, id As String)
         Dim ds = FreshDatabase()
         Dim f As New MeterNumberForm(ds, "2")
         f.Show()
@@ -797,12 +797,12 @@ Public Class DialogTests
 
 #End Region
 
-#Region "J20 FOrdnerAngelegt, J21 PnrLiegForm"
+#Region "FOrdnerAngelegt, PnrLiegForm"
 
     Private Const DocumentRoot As String = "L:\FM_VIEW\GBM"
 
     <Fact>
-    Public Sub J20_FolderMenu_ListsLiegenschaftenWithoutFolder()
+    Public Sub FolderMenu_ListsLiegenschaftenWithoutFolder()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim ids As List(Of String) = Nothing
@@ -821,7 +821,7 @@ Public Class DialogTests
     <InlineData("1000051 Halle", "100006")>
     <InlineData("Sport 100005", "100005,100006")>
     <InlineData("10000", "100005,100006")>
-    Public Sub J20_FOrdnerAngelegt_SixDigitPrefixRule(folder As String, missing As String)
+    Public Sub FOrdnerAngelegt_SixDigitPrefixRule(folder As String, missing As String)
         Dim ds = FreshDatabase()
         Dim dir = Path.Combine(DocumentRoot, folder)
         Directory.CreateDirectory(dir)
@@ -838,7 +838,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J21_ResponsibleMenu_ListsPersonsPerLiegenschaft()
+    Public Sub ResponsibleMenu_ListsPersonsPerLiegenschaft()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim rows As List(Of String) = Nothing
@@ -862,7 +862,7 @@ Public Class DialogTests
 
 #End Region
 
-#Region "J22 FDokumenteVerschiebenEBB"
+#Region "FDokumenteVerschiebenEBB"
 
     Private Shared Function OpenDocumentMover(panel As EMExEinMain) As Form
         Member(Of ToolStripMenuItem)(panel, "cmnudokumente").PerformClick()
@@ -876,7 +876,7 @@ Public Class DialogTests
 
     ''' <summary>A document whose rkv_id has no EBB part (5006) is listed without a new one.</summary>
     <Fact>
-    Public Sub J22_DocumentsMenu_ListsDocumentsWithOldAndNewRkvId()
+    Public Sub DocumentsMenu_ListsDocumentsWithOldAndNewRkvId()
         Dim ds = FreshDatabase()
         ds.ExcecuteNonQuery("insert into ixDoc (id, name, label, ext, path) values (5006, 'Altakt.pdf', 'Altakt', 'pdf', 'L:\FM_VIEW\GBM')")
         ds.ExcecuteNonQuery("insert into T_DOC_EXT (DocID, bezeichnung, CategoryID, WID, rkv_id) values (5006, 'Altakt', 1745, 10, 'ALTAKT')")
@@ -903,7 +903,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J22_FDokumenteVerschiebenEBB_FilterCheckboxShowsRowsToMove()
+    Public Sub FDokumenteVerschiebenEBB_FilterCheckboxShowsRowsToMove()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim f = OpenDocumentMover(panel)
@@ -921,7 +921,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J22_FDokumenteVerschiebenEBB_FilterBoxFiltersAfterItsDelay()
+    Public Sub FDokumenteVerschiebenEBB_FilterBoxFiltersAfterItsDelay()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim f = OpenDocumentMover(panel)
@@ -939,7 +939,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J22_FDokumenteVerschiebenEBB_SelectsAllAndNone()
+    Public Sub FDokumenteVerschiebenEBB_SelectsAllAndNone()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim f = OpenDocumentMover(panel)
@@ -954,7 +954,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J22_FDokumenteVerschiebenEBB_MovesTheFileAndUpdatesTheDocument()
+    Public Sub FDokumenteVerschiebenEBB_MovesTheFileAndUpdatesTheDocument()
         Dim ds = FreshDatabase()
         Dim source = Path.Combine("L:\FM_VIEW\GBM\100002\ENERGIEMANAGEMENT", "Lieferschein_Heizoel_2025.pdf")
         Dim targetRoot = Path.Combine(DocumentRoot, "100003")
@@ -991,10 +991,10 @@ Public Class DialogTests
 
 #End Region
 
-#Region "J23 FBezug, J24 FLiegInfo"
+#Region "FBezug, FLiegInfo"
 
     <Fact>
-    Public Sub J23_FBezug_ListsAllReferenceSizesAndAddsOne()
+    Public Sub FBezug_ListsAllReferenceSizesAndAddsOne()
         Dim ds = FreshDatabase()
         Dim f As New FBezug(ds, "1", 7)
         f.Show()
@@ -1017,7 +1017,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J23_FBezug_BenennungIsRequired()
+    Public Sub FBezug_BenennungIsRequired()
         Dim ds = FreshDatabase()
         Dim f As New FBezug(ds, "1", 7)
         f.Show()
@@ -1030,7 +1030,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J24_FLiegInfo_ShowsTheBuildingsInfo()
+    Public Sub FLiegInfo_ShowsTheBuildingsInfo()
         Dim ds = FreshDatabase()
         Dim f As New FLiegInfo(ds, 1)
         f.Show()
@@ -1048,7 +1048,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J24_FLiegInfo_SaveWritesTheShownInfo()
+    Public Sub FLiegInfo_SaveWritesTheShownInfo()
         Dim ds = FreshDatabase()
         Dim f As New FLiegInfo(ds, 2)
         f.Show()
@@ -1076,7 +1076,7 @@ Public Class DialogTests
     <InlineData(8, Nothing, "kiga@musterstadt.at|Huber Anna|0732 7070-601||")>
     <InlineData(2, Nothing, "vs-bach@musterstadt.at|Berger Eva|0664 1234567|Weber Karl (Schulwart)|0664 7654321")>
     <InlineData(2, "0009999", "vs-bach@musterstadt.at||0664 1234567|Weber Karl (Schulwart)|0664 7654321")>
-    Public Sub J24_FLiegInfo_KeepsTheStoredContacts(ebbId As Integer, pnr1 As String, shown As String)
+    Public Sub FLiegInfo_KeepsTheStoredContacts(ebbId As Integer, pnr1 As String, shown As String)
         Dim ds = FreshDatabase()
         If pnr1 IsNot Nothing Then ds.ExcecuteNonQuery("update T_EM_EBB set pnr1 = @p0, pnr2 = @p0 where ebb_id = 2", {ds.GetNewParameter("@p0", pnr1)})
         Dim f As New FLiegInfo(ds, ebbId)
@@ -1090,7 +1090,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub J24_FLiegInfo_SaveIsEnabledByAnEdit()
+    Public Sub FLiegInfo_SaveIsEnabledByAnEdit()
         Dim ds = FreshDatabase()
         Dim f As New FLiegInfo(ds, 2)
         f.Show()

@@ -1,5 +1,6 @@
-' Jobs that end in the host (J07 documents/plan/asset, J09, J10-J12, J14-J16): the plug-in's own
-' code runs to the host stand-in, which shows or logs what it was handed.
+' Jobs that end in the host (documents, plan and asset, reports, help, process, user rights,
+' navigation, search): the plug-in's own code runs to the host stand-in, which shows or logs
+' what it was handed.
 Imports System.IO
 Imports System.Reflection
 Imports TORTERIO
@@ -9,9 +10,9 @@ Imports TORTERIO.XMLStructure
 Public Class HostServiceTests
     Private Shared ReadOnly LastYear As Integer = Now.Year - 1
 
-#Region "J07 / J09 documents"
+#Region "documents"
     <Fact>
-    Public Sub J07_MeterDocument_HandsMeterToHostDialogAndReloadsGrid()
+    Public Sub MeterDocument_HandsMeterToHostDialogAndReloadsGrid()
         Dim ds = FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 1)
@@ -49,7 +50,7 @@ Public Class HostServiceTests
     <InlineData("False", "False", "False")>
     <InlineData("False", "True", "True")>
     <InlineData("True", "False", "True")>
-    Public Sub J07_MeterDocument_WriteRightFromEitherPolicy(toolWrite As String, liegenschaftWrite As String, expected As String)
+    Public Sub MeterDocument_WriteRightFromEitherPolicy(toolWrite As String, liegenschaftWrite As String, expected As String)
         FreshDatabase()
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe.AllowWrite") = toolWrite
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe@100001.AllowWrite") = liegenschaftWrite
@@ -61,7 +62,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J07_AcknowledgedMeterDocument_OffersNoAddOrRemove()
+    Public Sub AcknowledgedMeterDocument_OffersNoAddOrRemove()
         FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 1)
@@ -73,7 +74,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J07_MeterDocumentWithoutLiegenschaft_ShowsMessageInsteadOfDialog()
+    Public Sub MeterDocumentWithoutLiegenschaft_ShowsMessageInsteadOfDialog()
         Dim ds = FreshDatabase()
         ds.ExcecuteNonQuery("update T_EM_EBB set liegid = NULL where ebb_id = 2")
         Dim panel = ShowPanel()
@@ -88,7 +89,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J09_ReferenceSizeDocument_HandsEbbAndYearToHostDialog()
+    Public Sub ReferenceSizeDocument_HandsEbbAndYearToHostDialog()
         FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 1)
@@ -115,9 +116,9 @@ Public Class HostServiceTests
     End Sub
 #End Region
 
-#Region "J07 plan and asset"
+#Region "plan and asset"
     <Fact>
-    Public Sub J07_GoToPlan_OpensDrawingReferenceAndZoomsOnElement()
+    Public Sub GoToPlan_OpensDrawingReferenceAndZoomsOnElement()
         FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 1)
@@ -132,7 +133,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J07_GoToPlanWithoutDrawingReference_ZoomsOnHid()
+    Public Sub GoToPlanWithoutDrawingReference_ZoomsOnHid()
         Dim ds = FreshDatabase()
         ds.ExcecuteNonQuery("delete from DOX_PLANREF where REF_TYPE = 'Zeichnungsreferenz'")
         Dim panel = ShowPanel()
@@ -146,7 +147,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J07_GoToAsset_SwitchesToDoxWithAppSpaceAndHid()
+    Public Sub GoToAsset_SwitchesToDoxWithAppSpaceAndHid()
         FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 1)
@@ -161,7 +162,7 @@ Public Class HostServiceTests
     <InlineData("103", "colGoToPlan", False, "Es wurde keine Zuweisung hinterlegt!")>
     <InlineData("102", "colGoToDox", False, "Es konnte keine Zuweisung gefunden werden!")>
     <InlineData("101", "colGoToPlan", True, "Es konnte keine Zuweisung gefunden werden!")>
-    Public Sub J07_PlanOrAssetWithoutAssignment_ShowsMessage(meter As String, column As String, withoutPlanReference As Boolean, expected As String)
+    Public Sub PlanOrAssetWithoutAssignment_ShowsMessage(meter As String, column As String, withoutPlanReference As Boolean, expected As String)
         Dim ds = FreshDatabase()
         If withoutPlanReference Then ds.ExcecuteNonQuery("delete from DOX_PLANREF")
         Dim panel = ShowPanel()
@@ -174,9 +175,9 @@ Public Class HostServiceTests
     End Sub
 #End Region
 
-#Region "J10 reports, J11 help, J12 process"
+#Region "reports, help, process"
     <Fact>
-    Public Sub J10_Reports_RunOffeneMelderdatenWithPhoneNumbers()
+    Public Sub Reports_RunOffeneMelderdatenWithPhoneNumbers()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim report = OpenReportWindow(panel)
@@ -199,7 +200,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J10_OffeneMelderdaten_KeepsContactsWithOwnPhone()
+    Public Sub OffeneMelderdaten_KeepsContactsWithOwnPhone()
         Dim ds = FreshDatabase()
         ds.ExcecuteNonQuery("update T_EM_ENERGIE_EXTERNE_EINGABE set abgeschlossen = 0 where zaehler_id = '201' and jahr = '" & LastYear & "'")
         Dim panel = ShowPanel()
@@ -213,7 +214,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J10_ReportWindows_MinimizeRestoreArrangeAndCloseReachAllWindows()
+    Public Sub ReportWindows_MinimizeRestoreArrangeAndCloseReachAllWindows()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim first = OpenReportWindow(panel)
@@ -241,7 +242,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J11_Help_ShowsHelpAddress()
+    Public Sub Help_ShowsHelpAddress()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim log = CaptureConsole(Sub() Find(Of Button)(Find(Of Panel)(panel, "panTop"), "cmdHelp").PerformClick())
@@ -252,7 +253,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J12_Process_ListsMetersNotAcknowledged()
+    Public Sub Process_ListsMetersNotAcknowledged()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim button = Find(Of Button)(panel, "cmdProzess")
@@ -269,9 +270,9 @@ Public Class HostServiceTests
     End Sub
 #End Region
 
-#Region "J14 user rights, J15 navigation"
+#Region "user rights, navigation"
     <Fact>
-    Public Sub J14_UserRights_LinkEachResponsibleUserOnce()
+    Public Sub UserRights_LinkEachResponsibleUserOnce()
         Dim ds = FreshDatabase()
         Dim panel = ShowPanel()
         Dim menu = Member(Of ToolStripMenuItem)(panel, "cmnuUser")
@@ -288,7 +289,7 @@ Public Class HostServiceTests
 
     ''' <summary>A database error on the way is shown, not dropped.</summary>
     <Fact>
-    Public Sub J14_UserRights_DatabaseErrorIsShown()
+    Public Sub UserRights_DatabaseErrorIsShown()
         Dim ds = FreshDatabase()
         Dim panel = ShowPanel()
         ds.ExcecuteNonQuery("drop table ixxtab")
@@ -300,7 +301,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J14_UserRights_NoAnswerWritesNothing()
+    Public Sub UserRights_NoAnswerWritesNothing()
         Dim ds = FreshDatabase()
         Dim panel = ShowPanel()
         Member(Of ToolStripMenuItem)(panel, "cmnuUser").PerformClick()
@@ -310,7 +311,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J15_Navigation_SelectsBuildingYearAndMetersTab()
+    Public Sub Navigation_SelectsBuildingYearAndMetersTab()
         FreshDatabase()
         Dim panel = ShowPanel()
         SessionService.Set("Host", "EnergieEx_ShowZaehler", "1;" & (LastYear - 1))
@@ -330,7 +331,7 @@ Public Class HostServiceTests
     <InlineData("99;2024", "Der EBB-Eintrag konnte nicht gefunden werden!")>
     <InlineData("1", "Es wurde kein gültiges Jahr angegeben!")>
     <InlineData("1;abc", "Es wurde kein gültiges Jahr angegeben!")>
-    Public Sub J15_Navigation_UnknownBuildingOrYear_ShowsMessage(value As String, expected As String)
+    Public Sub Navigation_UnknownBuildingOrYear_ShowsMessage(value As String, expected As String)
         FreshDatabase()
         Dim panel = ShowPanel()
         SessionService.Set("Host", "EnergieEx_ShowZaehler", value)
@@ -339,9 +340,9 @@ Public Class HostServiceTests
     End Sub
 #End Region
 
-#Region "J16 search"
+#Region "search"
     <Fact>
-    Public Sub J16_Search_HostProgramPrintsRowsWithVisibleColumns()
+    Public Sub Search_HostProgramPrintsRowsWithVisibleColumns()
         FreshDatabase()
         Dim output As New StringWriter()
         Assert.Equal(0, HostStart.Program.RunSearch({"vonJahr=" & LastYear, "bisJahr=" & LastYear}, output))
@@ -365,7 +366,7 @@ Public Class HostServiceTests
     <InlineData("abgeschlossen=True", "1/{J},2/{J},3/{J}")>
     <InlineData("pnr1=$PNR$", "1/{J},3/{J}")>
     <InlineData("tarifgruppe=Treibstoff", "4/{J}")>
-    Public Sub J16_Search_ParametersFilterRows(values As String, expected As String)
+    Public Sub Search_ParametersFilterRows(values As String, expected As String)
         Dim ds = FreshDatabase()
         Dim provider As New GarlaRen.EMExEinSearchProvider(ds)
         SetValue(provider, "vonJahr", CStr(LastYear))
@@ -386,7 +387,7 @@ Public Class HostServiceTests
     <InlineData("200", "500", "", "False", "1,3,4")>
     <InlineData("200", "9999", "100001", "False", "2,3,4,5,8")>
     <InlineData("200", "9999", "100001", "unlesbar", "2,3,4,5,8")>
-    Public Sub J16_Search_SecurityLevelChoosesBuildings(level As String, supplierLevel As String, unreadableLiegenschaft As String, readRight As String, expected As String)
+    Public Sub Search_SecurityLevelChoosesBuildings(level As String, supplierLevel As String, unreadableLiegenschaft As String, readRight As String, expected As String)
         Dim ds = FreshDatabase()
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe.GroupLevel") = level
         HostSettings.Values("Policy.EnergiemanagementExterneEingabeDatenlieferant.GroupLevel") = supplierLevel
@@ -399,7 +400,7 @@ Public Class HostServiceTests
     End Sub
 
     <Fact>
-    Public Sub J16_SearchWithoutReadRight_FindsNothing()
+    Public Sub SearchWithoutReadRight_FindsNothing()
         FreshDatabase()
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe.AllowRead") = "False"
         Dim output As New StringWriter()

@@ -1,4 +1,4 @@
-' Jobs of the main panel (J01-J08), through the panel as the host stand-in loads it.
+' The main panel's jobs, through the panel as the host stand-in loads it.
 Imports System.Reflection
 Imports TORTERIO
 Imports TORTERIO.RKVView.CommonUIControls
@@ -8,10 +8,10 @@ Public Class MainPanelTests
     ' The panel presets last year; the sample entries are of that year and the one before.
     Private Shared ReadOnly LastYear As Integer = Now.Year - 1
 
-    ' ---------------------------------------------------------------- J01 start
+    ' ---------------------------------------------------------------- start
 
     <Fact>
-    Public Sub J01_Start_ListsBuildingsAndPresetsLastYear()
+    Public Sub Start_ListsBuildingsAndPresetsLastYear()
         FreshDatabase()
         Dim panel = ShowPanel()
         ' Level 100 (host.settings): every shown building, by name; 6 is hidden, 7 has no name.
@@ -40,7 +40,7 @@ Public Class MainPanelTests
     <InlineData("500", "", "False", "4,3,1")>
     <InlineData("9999", "100001,100004", "False", "8,3,5,2")>
     <InlineData("9999", "100001,100004", "unlesbar", "8,3,5,2")>
-    Public Sub J01_Start_AboveLevel100_ListsBuildingsBySupplierPolicy(supplierLevel As String, unreadable As String, readRight As String, expected As String)
+    Public Sub Start_AboveLevel100_ListsBuildingsBySupplierPolicy(supplierLevel As String, unreadable As String, readRight As String, expected As String)
         FreshDatabase()
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe.GroupLevel") = "200"
         HostSettings.Values("Policy.EnergiemanagementExterneEingabeDatenlieferant.GroupLevel") = supplierLevel
@@ -58,7 +58,7 @@ Public Class MainPanelTests
     End Sub
 
     <Fact>
-    Public Sub J01_Start_WithoutWriteRight_ReferenceSizeButtonsOff()
+    Public Sub Start_WithoutWriteRight_ReferenceSizeButtonsOff()
         FreshDatabase()
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe.AllowWrite") = "False"
         Dim panel = ShowPanel()
@@ -75,7 +75,7 @@ Public Class MainPanelTests
     <InlineData("200", "9999", False)>
     <InlineData("200", "100", True)>
     <InlineData("100", "9999", True)>
-    Public Sub J01_Start_DataEntryButton_FollowsAcknowledgementResetPolicy(level As String, resetLevel As String, enabled As Boolean)
+    Public Sub Start_DataEntryButton_FollowsAcknowledgementResetPolicy(level As String, resetLevel As String, enabled As Boolean)
         FreshDatabase()
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe.GroupLevel") = level
         HostSettings.Values("Policy.EnergiemanagementExterneEingabeDatenlieferant.GroupLevel") = "500"
@@ -88,7 +88,7 @@ Public Class MainPanelTests
     ''' <summary>Before 30 October the first start creates last year's process event and the
     ''' second finds it; from 30 October on no event is created.</summary>
     <Fact>
-    Public Sub J01_Start_CreatesLastYearsPmEventOnceAndOnlyBeforeOctober30()
+    Public Sub Start_CreatesLastYearsPmEventOnceAndOnlyBeforeOctober30()
         Dim ds = FreshDatabase()
         For i = 1 To 2
             ShowPanel().ParentForm.Close()
@@ -99,10 +99,10 @@ Public Class MainPanelTests
         Assert.Empty(Messages)
     End Sub
 
-    ' ---------------------------------------------------------------- J02 filter box
+    ' ---------------------------------------------------------------- filter box
 
     <Fact>
-    Public Sub J02_Filter_TypingFiltersEveryTextColumnAndSelectsSingleMatch()
+    Public Sub Filter_TypingFiltersEveryTextColumnAndSelectsSingleMatch()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim dgEbb = Grid(panel, "dgEbb")
@@ -129,7 +129,7 @@ Public Class MainPanelTests
     ''' <summary>A numeric text also compares the number columns (the EBB-ID), with a comma
     ''' as decimal separator: "8,0" is in no text column, but is EBB 8.</summary>
     <Fact>
-    Public Sub J02_Filter_NumericTextMatchesNumberColumns()
+    Public Sub Filter_NumericTextMatchesNumberColumns()
         FreshDatabase()
         Dim panel = ShowPanel()
         TypeFilter(panel, "8,0")
@@ -142,7 +142,7 @@ Public Class MainPanelTests
 
     ''' <summary>After a key the timer (every 250 ms) searches once the typing pauses.</summary>
     <Fact>
-    Public Sub J02_Filter_SearchesFromTimerAfterTypingPause()
+    Public Sub Filter_SearchesFromTimerAfterTypingPause()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim lbFilter = Find(Of Label)(panel, "lbFilter")
@@ -159,7 +159,7 @@ Public Class MainPanelTests
     End Sub
 
     <Fact>
-    Public Sub J02_Filter_PlaceholderIsNoFilterAndComesBackOnLeavingEmptyBox()
+    Public Sub Filter_PlaceholderIsNoFilterAndComesBackOnLeavingEmptyBox()
         FreshDatabase()
         Dim panel = ShowPanel()
         Dim txtFilter = Find(Of TextBox)(panel, "txtFilter")
@@ -182,7 +182,7 @@ Public Class MainPanelTests
     <Theory>
     <InlineData("Rat'haus")>
     <InlineData("#1")>
-    Public Sub J02_Filter_RefusesApostropheAndHashWithMessage(text As String)
+    Public Sub Filter_RefusesApostropheAndHashWithMessage(text As String)
         FreshDatabase()
         Dim panel = ShowPanel()
         TypeFilter(panel, text)
@@ -192,7 +192,7 @@ Public Class MainPanelTests
     End Sub
 
     <Fact>
-    Public Sub J02_Magnifier_ReloadsBuildingsFromDatabase()
+    Public Sub Magnifier_ReloadsBuildingsFromDatabase()
         Dim ds = FreshDatabase()
         Dim panel = ShowPanel()
         Exec(ds, "update T_EM_EBB set ausblenden = 0 where ebb_id = @id", "@id", 6)
@@ -203,10 +203,10 @@ Public Class MainPanelTests
         panel.ParentForm.Close()
     End Sub
 
-    ' ---------------------------------------------------------------- J03 only mine
+    ' ---------------------------------------------------------------- only mine
 
     <Fact>
-    Public Sub J03_OnlyMine_ListsBuildingsWithCurrentUsersPnr()
+    Public Sub OnlyMine_ListsBuildingsWithCurrentUsersPnr()
         Dim ds = FreshDatabase()
         ' 1 and 3 have the user's PNR as pnr1; 5 gets it as pnr2.
         Exec(ds, "update T_EM_EBB set pnr2 = @pnr where ebb_id = 5", "@pnr", "0004711")
@@ -221,10 +221,10 @@ Public Class MainPanelTests
         panel.ParentForm.Close()
     End Sub
 
-    ' ---------------------------------------------------------------- J04 select a building
+    ' ---------------------------------------------------------------- select a building
 
     <Fact>
-    Public Sub J04_SelectBuilding_ShowsLiegenschaftMetersReferenceSizesAndReports()
+    Public Sub SelectBuilding_ShowsLiegenschaftMetersReferenceSizesAndReports()
         FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 1)
@@ -284,7 +284,7 @@ Public Class MainPanelTests
     <InlineData(3, "Mittelschule Nord", "Nordstraße 12", "gebaeudeverwaltung@musterstadt.at", "Muster Max", "0732 7070 / 1234", "Gruber Franz", "0732 7070 / 3456")>
     <InlineData(4, "Bauhof", "Industriestraße 40", "bauhof@musterstadt.at", "Lang Peter", "", "", "")>
     <InlineData(2, "Volksschule Am Bach", "Schulgasse 5", "vs-bach@musterstadt.at", "Berger Eva", "0664 1234567", "Weber Karl (Schulwart)", "0664 7654321")>
-    Public Sub J04_SelectBuilding_AddressAndContactRules(ebbId As Integer, name As String, street As String, email As String, person1 As String, tel1 As String, person2 As String, tel2 As String)
+    Public Sub SelectBuilding_AddressAndContactRules(ebbId As Integer, name As String, street As String, email As String, person1 As String, tel1 As String, person2 As String, tel2 As String)
         FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, If(ebbId = 1, 2, 1))
@@ -298,7 +298,7 @@ Public Class MainPanelTests
     ''' <summary>The second person's name and phone are the selected building's: a person
     ''' without directory number has no phone, an unknown PNR gives neither.</summary>
     <Fact>
-    Public Sub J04_SelectBuilding_SecondPersonNotFromThePreviousBuilding()
+    Public Sub SelectBuilding_SecondPersonNotFromThePreviousBuilding()
         Dim ds = FreshDatabase()
         Exec(ds, "update T_EM_EBB set pnr2 = @p where ebb_id = 3", "@p", "0004714")
         Exec(ds, "update T_EM_EBB set pnr2 = @p where ebb_id = 5", "@p", "0009999")
@@ -315,7 +315,7 @@ Public Class MainPanelTests
 
     ''' <summary>Without write right the reference-size buttons stay off for every building.</summary>
     <Fact>
-    Public Sub J04_SelectBuilding_WithoutWriteRight_KeepsReferenceSizeButtonsOff()
+    Public Sub SelectBuilding_WithoutWriteRight_KeepsReferenceSizeButtonsOff()
         FreshDatabase()
         HostSettings.Values("Policy.EnergiemanagementExterneEingabe.AllowWrite") = "False"
         Dim panel = ShowPanel()
@@ -330,7 +330,7 @@ Public Class MainPanelTests
     ''' the mean storey height is volume / gross area, the room height 90 % of it. The light
     ''' is green only when every row is closed (NULL is not closed).</summary>
     <Fact>
-    Public Sub J04_ReferenceSizes_SummeRowAndClosedLight()
+    Public Sub ReferenceSizes_SummeRowAndClosedLight()
         Dim ds = FreshDatabase()
         For Each r In {({"A", "100,5", "200", "600", "1"}), ({"B", "1.000", "300", "k. A.", Nothing})}
             ds.ExcecuteNonQuery("insert into T_EM_ENERGIE_EXTERNE_EINGABE_BEZUGSGROESSEN (ebbid, jahr, benennung, flaechenetto, flaechebrutto, behBruttoVol, abgeschlossen) values (8, @j, @b, @n, @br, @v, @a)",
@@ -359,7 +359,7 @@ Public Class MainPanelTests
     <InlineData(2, False, "Green")>
     <InlineData(1, False, "Red")>
     <InlineData(8, True, "Red")>
-    Public Sub J04_Meters_PanelGreenOnlyWhenEveryMeterClosed(ebbId As Integer, withoutMeters As Boolean, colour As String)
+    Public Sub Meters_PanelGreenOnlyWhenEveryMeterClosed(ebbId As Integer, withoutMeters As Boolean, colour As String)
         Dim ds = FreshDatabase()
         If withoutMeters Then Exec(ds, "delete from T_EM_ZAEHLER where EBB_ID = @id", "@id", ebbId)
         Dim panel = ShowPanel()
@@ -372,7 +372,7 @@ Public Class MainPanelTests
     ''' <summary>Water rows (no indicators) show 0,00 as KZ and KZK, not the row before's; a
     ''' year without quantity before a year with one stops neither report.</summary>
     <Fact>
-    Public Sub J04_Reports_WaterRowsWithoutQuantityKeepTheirOwnFigures()
+    Public Sub Reports_WaterRowsWithoutQuantityKeepTheirOwnFigures()
         Dim ds = FreshDatabase()
         For Each view In {"Q_SU_VB", "Q_SU_VB_EKZ"}
             ds.ExcecuteNonQuery("insert into " & view & " (EBB_ID, ZAEHLER_ID, JAHR, GMEH, GMKO, GMKONETTO, Tage, T) values (1, 103, 2024, NULL, 500, 420, 366, 1), (1, 103, 2025, 1200, 2400, 2000, 365, 1)")
@@ -391,7 +391,7 @@ Public Class MainPanelTests
 
     ''' <summary>A year without costs cannot be computed: the report says so.</summary>
     <Fact>
-    Public Sub J04_Reports_ErrorWhileComputingIsShown()
+    Public Sub Reports_ErrorWhileComputingIsShown()
         Dim ds = FreshDatabase()
         ds.ExcecuteNonQuery("update Q_SU_VB set GMKO = NULL where ZAEHLER_ID = 102 and JAHR = 2024")
         Dim panel = ShowPanel()
@@ -403,7 +403,7 @@ Public Class MainPanelTests
     ''' <summary>The EKZ report leaves out sub-meters (ZAEHL_JA 'N'): the Mittelschule's
     ''' electricity sub-meter gives no E rows.</summary>
     <Fact>
-    Public Sub J04_EkzReport_LeavesOutSubMeters()
+    Public Sub EkzReport_LeavesOutSubMeters()
         FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 3)
@@ -413,10 +413,10 @@ Public Class MainPanelTests
         panel.ParentForm.Close()
     End Sub
 
-    ' ---------------------------------------------------------------- J05 year
+    ' ---------------------------------------------------------------- year
 
     <Fact>
-    Public Sub J05_YearChange_ReloadsMetersAndReferenceSizes()
+    Public Sub YearChange_ReloadsMetersAndReferenceSizes()
         FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 1)
@@ -434,10 +434,10 @@ Public Class MainPanelTests
         panel.ParentForm.Close()
     End Sub
 
-    ' ---------------------------------------------------------------- J06 reference sizes
+    ' ---------------------------------------------------------------- reference sizes
 
     <Fact>
-    Public Sub J06_Add_RequiresEveryFieldThenInsertsAndClears()
+    Public Sub Add_RequiresEveryFieldThenInsertsAndClears()
         Dim ds = FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 8)
@@ -467,7 +467,7 @@ Public Class MainPanelTests
     End Sub
 
     <Fact>
-    Public Sub J06_Calculate_VolumeFromGrossAreaAndStoreyHeight()
+    Public Sub Calculate_VolumeFromGrossAreaAndStoreyHeight()
         FreshDatabase()
         Dim panel = ShowPanel()
         ShowTab(panel, "tpBezug")
@@ -484,7 +484,7 @@ Public Class MainPanelTests
     End Sub
 
     <Fact>
-    Public Sub J06_Copy_AsksThenAddsTheYearBeforesRows()
+    Public Sub Copy_AsksThenAddsTheYearBeforesRows()
         Dim ds = FreshDatabase()
         Exec(ds, "delete from T_EM_ENERGIE_EXTERNE_EINGABE_BEZUGSGROESSEN where ebbid = 1 and jahr = @j", "@j", CStr(LastYear))
         Dim panel = ShowPanel()
@@ -504,7 +504,7 @@ Public Class MainPanelTests
     End Sub
 
     <Fact>
-    Public Sub J06_Acknowledge_TurnsButtonsOffAndRemovesDeleteIcons()
+    Public Sub Acknowledge_TurnsButtonsOffAndRemovesDeleteIcons()
         Dim ds = FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 1)
@@ -526,7 +526,7 @@ Public Class MainPanelTests
     End Sub
 
     <Fact>
-    Public Sub J06_Delete_AsksThenRemovesRow()
+    Public Sub Delete_AsksThenRemovesRow()
         Dim ds = FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 1)
@@ -549,7 +549,7 @@ Public Class MainPanelTests
         panel.ParentForm.Close()
     End Sub
 
-    ' ---------------------------------------------------------------- J07 / J08 meter row
+    ' ---------------------------------------------------------------- meter row
 
     ''' <summary>The edit icon opens the entry form for the meter's kind by its group id; the
     ''' meters are reloaded after it closes.</summary>
@@ -561,7 +561,7 @@ Public Class MainPanelTests
     <InlineData(1, "103", GarlaRen.ZaehlerArt.Wasser, "colKanalverrechnung")>
     <InlineData(3, "302", GarlaRen.ZaehlerArt.Holz, "colLagerstand")>
     <InlineData(4, "401", GarlaRen.ZaehlerArt.Motoren, "colVerbrauch")>
-    Public Sub J07_EditIcon_OpensEntryFormForMeterKindAndReloads(ebbId As Integer, meterId As String, kind As GarlaRen.ZaehlerArt, kindColumn As String)
+    Public Sub EditIcon_OpensEntryFormForMeterKindAndReloads(ebbId As Integer, meterId As String, kind As GarlaRen.ZaehlerArt, kindColumn As String)
         FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, ebbId)
@@ -587,7 +587,7 @@ Public Class MainPanelTests
     ''' <summary>The meter grid's context menu has "add meter", which opens MeterNumberForm for
     ''' the building; the meters are reloaded after it closes.</summary>
     <Fact>
-    Public Sub J08_AddMeter_FromMeterGridContextMenuOpensMeterNumberFormAndReloads()
+    Public Sub AddMeter_FromMeterGridContextMenuOpensMeterNumberFormAndReloads()
         FreshDatabase()
         Dim panel = ShowPanel()
         SelectBuilding(panel, 1)

@@ -1,5 +1,5 @@
 ' Turns the plug-in's T-SQL into SQLite's forms (see DataSource.vb). It translates only the
-' T-SQL constructs the plug-in's SQL uses (PLAN.md, "The data source stand-in"). Text inside
+' T-SQL constructs the plug-in's SQL uses. Text inside
 ' string literals ('...' with '' escapes) and bracketed names ([...]) is copied unchanged, and
 ' SQLite syntax the host stand-in writes itself (ifnull, insert or ignore) passes through.
 Imports System.Text
