@@ -243,7 +243,7 @@ Public Class Dblayer
         sql &= "order by ebb.ebb_id,zaehler_id,tarifgruppe" & vbCrLf
         Return ds.RunQueryTimeOut(sql, 240, sqlParameters?.ToArray())
     End Function
-    Public Shared Function InsertEintrag(ds As XMLStructure.TORTERIODataSource, Status As ZaehlerArt, ZaehlerNr As String, EBBID As String, Jahr As String, GrpId As String) As Boolean
+    Public Shared Function InsertEintrag(ds As XMLStructure.TORTERIODataSource, Art As ZaehlerArt, ZaehlerNr As String, EBBID As String, Jahr As String, GrpId As String) As Boolean
         Try
             Dim iu As New TORTERIO.BLL.InsertUpateManager(ds, "T_EM_ENERGIE_EXTERNE_EINGABE")
             iu.AddDataParameter("zaehler_id", ZaehlerNr)
@@ -258,7 +258,7 @@ Public Class Dblayer
             Return False
         End Try
     End Function
-    Public Shared Function UpdateEintrag(ds As XMLStructure.TORTERIODataSource, autoID As Integer, Status As ZaehlerArt, ZaehlerNr As String, EBBID As String, Grp As String,
+    Public Shared Function UpdateEintrag(ds As XMLStructure.TORTERIODataSource, autoID As Integer, Art As ZaehlerArt, ZaehlerNr As String, EBBID As String, Grp As String,
                                          energietraeger As String, mengeeinheit As String, verbrauchsstelle As String, ablesedatum As String, zaehlerstand As String,
                                          TankinhaltJahresmenge As String, Einkaufsmenge As String, KostenNetto As String,
                                          Zaehlerkonstante As String, EinfachTarif As String, WinterTag As String, WinterNacht As String, SommerTag As String, SommerNacht As String,
@@ -266,20 +266,20 @@ Public Class Dblayer
                                      Anmerkung As String, ByVal Lagerstand As String, ByVal Bemerkung As String, UserId As Integer, StatusBearbeitung As String) As Boolean
         Try
             Dim iu As New TORTERIO.BLL.InsertUpateManager(ds, "T_EM_ENERGIE_EXTERNE_EINGABE")
-            If Status = ZaehlerArt.Fernwaerme Then
+            If Art = ZaehlerArt.Fernwaerme Then
                 iu.AddDataParameter("Energietraeger", energietraeger)
                 iu.AddDataParameter("Mengeneinheit", mengeeinheit)
                 iu.AddDataParameter("verbrauchsstelle", verbrauchsstelle)
                 iu.AddDataParameter("Ablesedatum", ablesedatum)
                 iu.AddDataParameter("Zaehlerstand", zaehlerstand)
-            ElseIf Status = ZaehlerArt.Erdgas Then
+            ElseIf Art = ZaehlerArt.Erdgas Then
                 iu.AddDataParameter("Energietraeger", energietraeger)
                 iu.AddDataParameter("Mengeneinheit", mengeeinheit)
                 iu.AddDataParameter("verbrauchsstelle", verbrauchsstelle)
                 iu.AddDataParameter("Ablesedatum", ablesedatum)
                 iu.AddDataParameter("Zaehlerstand", zaehlerstand)
                 iu.AddDataParameter("Zaehlerkonstante", Zaehlerkonstante)
-            ElseIf Status = ZaehlerArt.Oel Then
+            ElseIf Art = ZaehlerArt.Oel Then
                 iu.AddDataParameter("Energietraeger", energietraeger)
                 iu.AddDataParameter("Mengeneinheit", mengeeinheit)
                 iu.AddDataParameter("verbrauchsstelle", verbrauchsstelle)
@@ -287,7 +287,7 @@ Public Class Dblayer
                 iu.AddDataParameter("tankinhaltjahresmenge", TankinhaltJahresmenge)
                 iu.AddDataParameter("einkaufsmenge", Einkaufsmenge)
                 iu.AddDataParameter("kostennetto", KostenNetto)
-            ElseIf Status = ZaehlerArt.Holz Then
+            ElseIf Art = ZaehlerArt.Holz Then
                 iu.AddDataParameter("Energietraeger", energietraeger)
                 iu.AddDataParameter("Mengeneinheit", mengeeinheit)
                 iu.AddDataParameter("verbrauchsstelle", verbrauchsstelle)
@@ -295,7 +295,7 @@ Public Class Dblayer
                 iu.AddDataParameter("lagerstand", Lagerstand)
                 iu.AddDataParameter("einkaufsmenge", Einkaufsmenge)
                 iu.AddDataParameter("kostennetto", KostenNetto)
-            ElseIf Status = ZaehlerArt.Strom Then
+            ElseIf Art = ZaehlerArt.Strom Then
                 iu.AddDataParameter("Energietraeger", energietraeger)
                 iu.AddDataParameter("Mengeneinheit", mengeeinheit)
                 iu.AddDataParameter("verbrauchsstelle", verbrauchsstelle)
@@ -310,13 +310,13 @@ Public Class Dblayer
                 iu.AddDataParameter("sommer", Sommer)
                 iu.AddDataParameter("tag", Tag)
                 iu.AddDataParameter("nacht", Nacht)
-            ElseIf Status = ZaehlerArt.Wasser Then
+            ElseIf Art = ZaehlerArt.Wasser Then
                 iu.AddDataParameter("Mengeneinheit", mengeeinheit)
                 iu.AddDataParameter("verbrauchsstelle", verbrauchsstelle)
                 iu.AddDataParameter("Ablesedatum", ablesedatum)
                 iu.AddDataParameter("Zaehlerstand", zaehlerstand)
                 iu.AddDataParameter("Kanalverrechnung", Kanalverrechnung)
-            ElseIf Status = ZaehlerArt.Motoren Then
+            ElseIf Art = ZaehlerArt.Motoren Then
                 iu.AddDataParameter("Mengeneinheit", mengeeinheit)
                 iu.AddDataParameter("Ablesedatum", ablesedatum)
                 iu.AddDataParameter("Verbrauch", Verbrauch)

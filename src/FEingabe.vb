@@ -12,7 +12,7 @@ Public Class FEingabe
     Private m_dt As DataTable
     Private m_GruID As String
     Private m_UID As Integer
-    Private m_Enum As AnzeigeEnum
+    Private m_Anzeige As AnzeigeEnum
     Private m_jahr As String
     Private m_SecPolicy As DRARALIOSecurityPolicy
     Private m_SecPolicyQuittierungAufheben As DRARALIOSecurityPolicy
@@ -49,7 +49,7 @@ Public Class FEingabe
         m_ZaehlerID = ZaehlerID
         m_ZaehlerNr = ZaehlerNR
         m_GruID = GruID
-        m_Enum = AnzeigeEnum
+        m_Anzeige = AnzeigeEnum
         m_UID = DRARALIOSecurityProvider.CurrentUser.ID
         m_jahr = jahr
 
@@ -249,7 +249,7 @@ Public Class FEingabe
         Try
             ' Review mode: the grid is read-only, un-acknowledging is offered, and the remark
             ' stays editable.
-            If m_Enum = AnzeigeEnum.InterneEingabeAuslesen Then
+            If m_Anzeige = AnzeigeEnum.InterneEingabeAuslesen Then
                 dgEingabe.ReadOnly = True
                 cmdQuittierungAufheben.Visible = True
                 cmdQuittierungAufheben.Enabled = True
@@ -258,7 +258,7 @@ Public Class FEingabe
                 cmdQuittieren.Enabled = False
                 tbJahr.Visible = False
                 tbBemerkung.ReadOnly = False
-            ElseIf m_Enum = AnzeigeEnum.ExterneEingabe Then
+            ElseIf m_Anzeige = AnzeigeEnum.ExterneEingabe Then
                 cmdQuittierungAufheben.Visible = False
                 tbBemerkung.Enabled = False
                 cmbStatus.Enabled = False
